@@ -1,0 +1,3 @@
+Partial Public Class frmAud_ConsultaAnualIns2
+    Inherits System.Windows.Forms.Form
+End Class
