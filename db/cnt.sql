@@ -1,0 +1,1 @@
+-- Accounting database (BDCnt_<licence>_<year>), MariaDB.
