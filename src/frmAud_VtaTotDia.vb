@@ -177,6 +177,7 @@ Public Class frmAud_VtaTotDia
     End Sub
 
     Private Sub Ejecuta_Proceso()
+        strFiltro = ""
         If cmbDiaSem.SelectedIndex = 0 Then
             If cmbDiaMes.SelectedIndex = 0 Then
                 strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")

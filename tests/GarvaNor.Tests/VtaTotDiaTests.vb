@@ -30,6 +30,13 @@ Public Class VtaTotDiaTests
             frm.cmbDiaSem.SelectedIndex = 1          ' Lunes
             Assert.Equal("2", frm.lblDias.Text)
             Assert.Equal("2,500.00", frm.lblVtaNeta.Text)
+            ' Narrowing, then widening the range while a weekday is chosen totals the days shown
+            frm.cmbDiaSem.SelectedIndex = 0
+            frm.dtpFechaFin.Value = #3/3/2026#
+            frm.cmbDiaSem.SelectedIndex = 1
+            frm.dtpFechaFin.Value = #3/9/2026#
+            Assert.Equal("2", frm.lblDias.Text)
+            Assert.Equal("2,500.00", frm.lblVtaNeta.Text)
             frm.cmbDiaSem.SelectedIndex = 0
             frm.cmbDiaMes.SelectedIndex = 3          ' día 3
             Assert.Equal("1", frm.lblDias.Text)
