@@ -7,11 +7,15 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuVtaAnual As New MenuItem("Ventas anuales por día y mes")
+    Friend WithEvents mnuVtaAnualConc As New MenuItem("Indicadores anuales concentrados")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
+        mnuVentas.MenuItems.Add(mnuVtaAnual)
+        mnuVentas.MenuItems.Add(mnuVtaAnualConc)
         mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
@@ -25,6 +29,14 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    Private Sub mnuVtaAnual_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaAnual.Click
+        Abrir(New frmAud_VtaAnual)
+    End Sub
+
+    Private Sub mnuVtaAnualConc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaAnualConc.Click
+        Abrir(New frmAud_VtaAnualConc)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click

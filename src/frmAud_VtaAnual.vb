@@ -108,6 +108,7 @@ Partial Public Class frmAud_VtaAnual
 
     Private Sub Calcula_totales()
         Inicializa_tot()
+        decAnual = 0
         intJ = Val(davVenta.Count.ToString)
 
         ' Nothing compares as zero for an Integer, so this only skips an empty table.
@@ -131,7 +132,6 @@ Partial Public Class frmAud_VtaAnual
 
                 ' For example, 1,000.00 in January and 2,500.50 in March, with the other months at
                 ' zero, give 3,500.50.
-                decAnual = 0
                 For intI = 1 To 12
                     decAnual += decTot(intI)
                 Next

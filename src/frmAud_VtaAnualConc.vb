@@ -98,6 +98,7 @@ Public Class frmAud_VtaAnualConc
                 Try
                     modRep = 4
                     modDataView = davVenta
+                    modTitRep = If(cmbLoc.SelectedIndex = 0, "", "Localización " & cmbLoc.Text)
                     ' The report window reads modRep and modDataView, so both are set before it
                     ' opens. The log entry below is written only after the window closes. Any
                     ' exception skips the entry because the Catch is empty.
