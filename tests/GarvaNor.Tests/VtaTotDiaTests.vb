@@ -45,16 +45,19 @@ Public Class VtaTotDiaTests
     End Sub
 
     <Fact>
-    Public Sub Imprimir_muestra_los_dias_y_registra_la_impresion()
+    Public Sub Imprimir_y_Grafica_muestran_los_dias_y_registran_la_impresion()
         Dim intAntes As Integer = Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count
         Using frm = Abrir()
-            Dim ventanas = ConVentanas(Sub() Boton(frm, 4))
-            Dim rpt = ventanas.Single().Reporte
-            Assert.IsType(Of cyrVtaTotDia)(rpt)
-            Assert.Equal(3, CType(rpt.Origen, DataTable).Rows.Count)
-            Assert.StartsWith("Ventas Del ", CStr(rpt.Parametros("RangoFechas")))
+            Dim ventanas = ConVentanas(Sub()
+                                           Boton(frm, 4)
+                                           Boton(frm, 6)
+                                       End Sub)
+            Assert.IsType(Of cyrVtaTotDia)(ventanas(0).Reporte)
+            Assert.IsType(Of cyrVtaTotDiaGraf)(ventanas(1).Reporte)
+            Assert.Equal(3, CType(ventanas(1).Reporte.Origen, DataTable).Rows.Count)
+            Assert.StartsWith("Ventas Del ", CStr(ventanas(0).Reporte.Parametros("RangoFechas")))
         End Using
-        Assert.Equal(intAntes + 1, Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count)
+        Assert.Equal(intAntes + 2, Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count)
     End Sub
 
 End Class
