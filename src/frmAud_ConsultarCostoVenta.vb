@@ -195,6 +195,9 @@ Partial Public Class frmAud_ConsultarCostoVenta
         modNomGpo = ""
 
         Dg = Me.grdCdx.TableStyles(0)
+        ' Mono's DataGrid moves its current row only once it has a window handle, and the hidden grids that
+        ' Cargar_strFilGpo and Cargar_strFilAlm walk row by row never get one by being shown.
+        Dim hGrids() As IntPtr = {grdGpo.Handle, grdAlm.Handle}
 
         Exhibe_grid()
 
@@ -308,7 +311,7 @@ Partial Public Class frmAud_ConsultarCostoVenta
                 davCdx2.RowFilter = strFiltro
 
                 modFiltros = "Costo de Venta Anual a " & cmbMes.SelectedItem & " del " & modAno & "    " & mFilGpo & "   " & mFilAlm
-                modRep = 65
+                modRep = 66
                 modDataView = davCdx2
                 frmImp.ShowDialog()
 

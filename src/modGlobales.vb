@@ -33,6 +33,9 @@ Public Module modGlobales
     Public mstrPor, mstrPorFac, mMsgVta, mMsgCtoVtaFac, mFilGpo, mFilAlm As String
     Public mSup, mCat, mSub, mPlu As String
 
+    ' Costo de ventas: tasas de IVA que lee OpePrm (columnas 103 a 106)
+    Public mIva0, mIva1, mIva2, mIva3 As Decimal
+
     ' Claves devueltas por las consultas
     Public modClave, modNol, modNoc As String
     Public modClaveAlm, modClaveBas, modClaveCli, modClaveCnt, modClaveGpo, modClaveIns, modClaveNom, modClavePrv, modClaveRec, modClaveSel, modClaveUco As String
