@@ -7,12 +7,16 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuCostos As New MenuItem("&Costos")
+    Friend WithEvents mnuRecetario As New MenuItem("Analizar recetas")
+    Friend WithEvents mnuAuditar As New MenuItem("Auditoría de costos")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuSalir})
+        mnuCostos.MenuItems.AddRange(New MenuItem() {mnuRecetario, mnuAuditar})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuCostos, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -25,6 +29,16 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    Private Sub mnuRecetario_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRecetario.Click
+        modRepRec = 28
+        modStaRep = 0
+        Abrir(New frmAud_Recetario)
+    End Sub
+
+    Private Sub mnuAuditar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAuditar.Click
+        Abrir(New frmAud_Auditar)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click

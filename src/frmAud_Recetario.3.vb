@@ -8,7 +8,6 @@ Partial Public Class frmAud_Recetario
 #End Region
 
 #Region " Variables Menu Contextual "
-    Dim intMaxOpc As Integer
 #End Region
 
 #Region " Variables Filtros "

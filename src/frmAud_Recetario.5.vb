@@ -11,10 +11,6 @@ Partial Public Class frmAud_Recetario
 
 #Region " Declaraciones "
 
-    Dim cnnBDOpeCdx As SqlConnection
-    Dim cnnBDOpeBas As SqlConnection
-    Dim cnnBDOpeRec As SqlConnection
-
 
 #End Region
 

@@ -54,6 +54,7 @@ Public Module modGlobales
     Public Sub Main()
         Application.EnableVisualStyles()
         Leer_Configuracion(IO.Path.Combine(Application.StartupPath, "GarvaNor.ini"))
+        Leer_Parametros()
         Application.Run(New frmAud_Menu)
     End Sub
 
@@ -93,6 +94,33 @@ Public Module modGlobales
     Private Function Cadena_Conexion(ByVal strBD As String) As String
         Return "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & strBD & ";POOLING=FALSE"
     End Function
+
+    ' Costos de recetas: frmAud_Recetario y frmAud_Auditar usan estos parámetros sin leerlos.
+    ''' <summary>Lee de OpePrm '0001' (por posición) los porcentajes de costeo, el IVA y modVecCom.</summary>
+    Public Sub Leer_Parametros()
+        Dim cnnBDOpe As New SqlClient.SqlConnection(modstrcnnBDOpe)
+        Dim cmdPrm As New SqlClient.SqlCommand("SELECT * FROM OpePrm WHERE OpePrm_Cve = @Cve", cnnBDOpe)
+        Dim darPrm As SqlClient.SqlDataReader = Nothing
+        Dim Dec = Function(intCol As Integer) If(darPrm.IsDBNull(intCol), 0D, darPrm.GetDecimal(intCol))
+        Try
+            cnnBDOpe.Open()
+            cmdPrm.Parameters.AddWithValue("@Cve", "0001")
+            darPrm = cmdPrm.ExecuteReader()
+            If darPrm.Read() Then
+                modDecUsoHer = Dec(1)
+                modDecInd = Dec(2)
+                modDecIva = Dec(3)
+                modPctoMin = Dec(5)
+                modPctoMax = Dec(6)
+                modVecCom = If(darPrm.IsDBNull(26), StrDup(100, "0"), darPrm.GetString(26))
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Parámetros", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If darPrm IsNot Nothing Then darPrm.Close()
+            cnnBDOpe.Close()
+        End Try
+    End Sub
 
     ''' <summary>Graba strTipo y strActividad en la bitácora de seguridad.</summary>
     Public Sub Registra_seguridad()

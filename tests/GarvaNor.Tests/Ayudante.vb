@@ -65,8 +65,9 @@ Public Module Ayudante
 
     ''' <summary>
     ''' Runs accion; each modal window it opens (the report window, a message box) is recorded and closed.
+    ''' alAbrir, if given, acts on each window first (picks a row, answers Yes); a window it closes stays closed.
     ''' </summary>
-    Public Function ConVentanas(ByVal accion As Action) As List(Of Ventana)
+    Public Function ConVentanas(ByVal accion As Action, Optional ByVal alAbrir As Action(Of Form) = Nothing) As List(Of Ventana)
         Dim lista As New List(Of Ventana)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
@@ -76,7 +77,9 @@ Public Module Ayudante
                                      Dim visor = TryCast(If(frm.GetType().GetField("_CrystalReportViewer1", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(frm), Nothing), CrystalDecisions.Windows.Forms.CrystalReportViewer)
                                      If visor IsNot Nothing Then v.Reporte = TryCast(visor.ReportSource, ReportDocument)
                                      lista.Add(v)
-                                     frm.Close()
+                                     Dim resAntes As DialogResult = frm.DialogResult
+                                     If alAbrir IsNot Nothing Then alAbrir(frm)
+                                     If frm.DialogResult = resAntes Then frm.Close()
                                  Next
                              End Sub
         tmr.Start()

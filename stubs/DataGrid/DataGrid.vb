@@ -1,0 +1,55 @@
+' Stand-in for Mono's System.Windows.Forms.DataGrid, which differs from .NET Framework's on an empty
+' list: Mono reports CurrentRowIndex 0 (not -1), and setting it or Select(0) then throws
+' IndexOutOfRangeException; and when a filtered list goes from empty to non-empty Mono keeps no rows
+' until the list is refreshed. The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely
+' on the .NET behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
+' DataGrid.vbproj compiles this file with DATAGRID_BASE into GarvaNor.DataGrid.dll (the base class);
+' the program compiles it without, so its System.Windows.Forms.DataGrid takes the place of Mono's.
+#If DATAGRID_BASE Then
+Namespace Global.GarvaNor.Mono
+
+    Public Class DataGridBase
+        Inherits System.Windows.Forms.DataGrid
+
+        Private Function Filas() As Integer
+            Return If(ListManager Is Nothing, 0, ListManager.Count)
+        End Function
+
+        Public Shadows Property CurrentRowIndex As Integer
+            Get
+                Return If(Filas() = 0, -1, MyBase.CurrentRowIndex)
+            End Get
+            Set(ByVal value As Integer)
+                If Filas() > 0 Then Reintentar(Sub() MyBase.CurrentRowIndex = Math.Max(0, Math.Min(value, Filas() - 1)))
+            End Set
+        End Property
+
+        Public Shadows Sub [Select](ByVal row As Integer)
+            If row >= 0 AndAlso row < Filas() Then Reintentar(Sub() MyBase.Select(row))
+        End Sub
+
+        Public Shadows Sub UnSelect(ByVal row As Integer)
+            If row >= 0 AndAlso row < Filas() Then Reintentar(Sub() MyBase.UnSelect(row))
+        End Sub
+
+        ' Mono's rows are stale (see above): refresh the list once and try again.
+        Private Sub Reintentar(ByVal accion As Action)
+            Try
+                accion()
+            Catch ex As IndexOutOfRangeException
+                ListManager.Refresh()
+                accion()
+            End Try
+        End Sub
+    End Class
+
+End Namespace
+#Else
+Namespace Global.System.Windows.Forms
+
+    Public Class DataGrid
+        Inherits Global.GarvaNor.Mono.DataGridBase
+    End Class
+
+End Namespace
+#End If
