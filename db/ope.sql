@@ -127,7 +127,7 @@ CREATE OR REPLACE VIEW vwBas AS
 -- Recipes with the columns the forms fill in (costs, percentages, aFil).
 CREATE OR REPLACE VIEW vwRec AS
   SELECT OpeRec_Cve AS aCve, OpeRec_Des AS aDes, OpeRec_Uni AS aUni, OpeRec_Gpo AS aGpo, OpeRec_Sel AS aSel,
-         OpeRec_Tip AS aTip, OpeRec_Img AS aImg, OpeRec_Pmi AS aPmi, OpeRec_Ven AS aVen,
+         OpeRec_Tip AS aTip, COALESCE(OpeRec_Img, '') AS aImg, OpeRec_Pmi AS aPmi, OpeRec_Ven AS aVen,
          OpeRec_Pc1 AS aPc1, OpeRec_Pc2 AS aPc2,
          CAST(0 AS DECIMAL(18,4)) AS aCmp, CAST(0 AS DECIMAL(18,4)) AS aCmo, CAST(0 AS DECIMAL(18,4)) AS aCeq,
          CAST(0 AS DECIMAL(18,4)) AS aCdi, CAST(0 AS DECIMAL(18,4)) AS aCmi, CAST(0 AS DECIMAL(18,4)) AS aCuh,

@@ -153,7 +153,7 @@ Public Class frmAud_Auditar
 
         If modRecVer > 0 Then
             lblRecVer.Text = "Se detectaron" & "   " & modRecVer.ToString() & "   " & "Recetas"
-            lblLeyenda.Text = "Que su porcentaje de costo ideal, es mayor que el actual"
+            lblLeyenda.Text = "Que su porcentaje de costo es mayor que el ideal"
         Else
             lblRecVer.Text = ""
             lblLeyenda.Text = ""
@@ -384,6 +384,7 @@ Public Class frmAud_Auditar
         End Try
     End Sub
     Private Sub Leer_decFr()
+        decFr = 1
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -393,8 +394,7 @@ Public Class frmAud_Auditar
             dapBas.SelectCommand = New SqlCommand(strBas, cnnBDOpe)
             dapBas.SelectCommand.Parameters.AddWithValue("@OpeBas_Cve", ParametroStr(strClaveBas))
             darBas = cmdBas.ExecuteReader
-            ' decFr is a form field and is not reset here. When no OpeBas row exists it keeps the
-            ' value of the previous básico. A null or non-decimal column 9 gives 1.
+            ' decFr starts at 1, so a missing OpeBas row, or a null or non-decimal column 9, gives 1.
             If darBas.HasRows Then
                 If darBas.Read Then
                     Try

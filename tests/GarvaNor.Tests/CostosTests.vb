@@ -235,8 +235,21 @@ Public Class CostosTests
             frm.Show()
             Assert.Equal({"3", "2", "1", "1", "1", "2", "1"}, {frm.lblRec, frm.lblAli, frm.lblBeb, frm.lblPreVta, frm.lblMarCto, frm.lblMin, frm.lblMax}.Select(Function(l) l.Text))
             Assert.Equal("Se detectaron   1   Recetas", frm.lblRecVer.Text)
+            Assert.Equal("Que su porcentaje de costo es mayor que el ideal", frm.lblLeyenda.Text)
             Assert.Equal({"6", "4", "1", "1", "1"}, {frm.lblIns, frm.lblMp, frm.lblMo, frm.lblEq, frm.lblBas}.Select(Function(l) l.Text))
             Assert.Equal({"1", "3", "20", "40"}, {frm.lblPlu, frm.lblTotPlus, frm.lblPctoMin, frm.lblPctoMax}.Select(Function(l) l.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub La_auditoria_toma_rendimiento_1_para_un_basico_sin_registro()
+        ' Pan uses basic 400002 (1 kg harina = 20), which has no OpeBas row; Pastel, costed before it,
+        ' uses Masa base with yield 4, which must not carry over.
+        Sql(modstrBDOpe, "INSERT INTO OpeRec (OpeRec_Cve, OpeRec_Des, OpeRec_Tip, OpeRec_Ven, OpeRec_Pc1) VALUES ('566666','Pan',0,100,30)")
+        Sql(modstrBDOpe, "INSERT INTO OpeCdx VALUES ('566666','400002',1,0), ('400002','100001',1,0)")
+        Using frm As New frmAud_Auditar
+            frm.Show()
+            Assert.Equal(20D, CDec(CType(Campo(frm, "davRec"), DataView).Table.Select("aCve = '566666'")(0)("aCmp")))
         End Using
     End Sub
 
