@@ -46,3 +46,51 @@ CREATE OR REPLACE VIEW vwCdx AS
          OpeCdx_Vol * (1 + OpeCdx_Pde / 100) * COALESCE(OpeIns_Pco, OpeBas_Pco) AS aExt,
          COALESCE(OpeBas_Img, '') AS aImg
   FROM OpeCdx LEFT JOIN OpeIns ON OpeIns_Cve = OpeCdx_Ins LEFT JOIN OpeBas ON OpeBas_Cve = OpeCdx_Ins;
+
+-- Recipes (key "5" + PLU), read by ordinal: 11 sale price, 12 ideal cost %.
+CREATE TABLE IF NOT EXISTS OpeRec (
+  OpeRec_Cve CHAR(6) NOT NULL PRIMARY KEY,
+  OpeRec_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeRec_Uni VARCHAR(10) NOT NULL DEFAULT '',
+  OpeRec_Gpo CHAR(3) NOT NULL DEFAULT '',
+  OpeRec_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeRec_Img VARCHAR(100) NOT NULL DEFAULT '',
+  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpeRec_Tip INT NOT NULL DEFAULT 0,
+  OpeRec_Ven DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0
+);
+
+-- Operation parameters, one row per key ('0001'), read by ordinal: 1 tool use %, 2 overheads %, 3 IVA %,
+-- 4 IVA included ('0'/'1'), 5/6 min/max variance %, 7 operating month, 13 exchange rate, 18-25 stores and
+-- accounts, 26 VecCom, 32 VecFac. Unnamed positions are kept as OpePrm_nn.
+CREATE TABLE IF NOT EXISTS OpePrm (
+  OpePrm_Cve CHAR(4) NOT NULL PRIMARY KEY,
+  OpePrm_UsoHer DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_Ind DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_Iva DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_IvaInc CHAR(1) NOT NULL DEFAULT '0',
+  OpePrm_PctoMin DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_PctoMax DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_MesOpe VARCHAR(2) NOT NULL DEFAULT '01',
+  OpePrm_08 VARCHAR(50) NULL, OpePrm_09 VARCHAR(50) NULL, OpePrm_10 VARCHAR(50) NULL,
+  OpePrm_11 VARCHAR(50) NULL, OpePrm_12 VARCHAR(50) NULL,
+  OpePrm_Tca DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpePrm_14 VARCHAR(50) NULL, OpePrm_15 VARCHAR(50) NULL, OpePrm_16 VARCHAR(50) NULL, OpePrm_17 VARCHAR(50) NULL,
+  OpePrm_AlmCom CHAR(3) NOT NULL DEFAULT '001',
+  OpePrm_AlmVta CHAR(3) NOT NULL DEFAULT '001',
+  OpePrm_Adu VARCHAR(50) NOT NULL DEFAULT '',
+  OpePrm_CtaIva VARCHAR(20) NOT NULL DEFAULT '',
+  OpePrm_NomCtaIva VARCHAR(60) NOT NULL DEFAULT '',
+  OpePrm_Tipo VARCHAR(10) NOT NULL DEFAULT '',
+  OpePrm_CtaComPrv VARCHAR(20) NOT NULL DEFAULT '',
+  OpePrm_NomComPrv VARCHAR(60) NOT NULL DEFAULT '',
+  OpePrm_VecCom VARCHAR(100) NOT NULL DEFAULT '',
+  OpePrm_27 VARCHAR(50) NULL, OpePrm_28 VARCHAR(50) NULL, OpePrm_29 VARCHAR(50) NULL,
+  OpePrm_30 VARCHAR(50) NULL, OpePrm_31 VARCHAR(50) NULL,
+  OpePrm_VecFac VARCHAR(100) NOT NULL DEFAULT ''
+);

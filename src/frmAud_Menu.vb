@@ -7,11 +7,16 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuFecSup As New MenuItem("Ventas por supercategoría")
+    Friend WithEvents mnuFecCat As New MenuItem("Ventas por categoría")
+    Friend WithEvents mnuFecSub As New MenuItem("Ventas por subcategoría")
+    Friend WithEvents mnuFecPlu As New MenuItem("Ventas por plu (alto movimiento)")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
+        mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
         mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
@@ -25,6 +30,22 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    Private Sub mnuFecSup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSup.Click
+        Abrir(New frmAud_FecSup)
+    End Sub
+
+    Private Sub mnuFecCat_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecCat.Click
+        Abrir(New frmAud_FecCat)
+    End Sub
+
+    Private Sub mnuFecSub_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSub.Click
+        Abrir(New frmAud_FecSub)
+    End Sub
+
+    Private Sub mnuFecPlu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecPlu.Click
+        Abrir(New frmAud_FecPlu)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click

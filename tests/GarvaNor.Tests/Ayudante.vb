@@ -65,8 +65,9 @@ Public Module Ayudante
 
     ''' <summary>
     ''' Runs accion; each modal window it opens (the report window, a message box) is recorded and closed.
+    ''' enVentana, if given, first works the window (e.g. picks a row in a lookup dialog).
     ''' </summary>
-    Public Function ConVentanas(ByVal accion As Action) As List(Of Ventana)
+    Public Function ConVentanas(ByVal accion As Action, Optional ByVal enVentana As Action(Of Form) = Nothing) As List(Of Ventana)
         Dim lista As New List(Of Ventana)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
@@ -76,6 +77,7 @@ Public Module Ayudante
                                      Dim visor = TryCast(If(frm.GetType().GetField("_CrystalReportViewer1", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(frm), Nothing), CrystalDecisions.Windows.Forms.CrystalReportViewer)
                                      If visor IsNot Nothing Then v.Reporte = TryCast(visor.ReportSource, ReportDocument)
                                      lista.Add(v)
+                                     If enVentana IsNot Nothing Then enVentana(frm)
                                      frm.Close()
                                  Next
                              End Sub
