@@ -339,10 +339,13 @@ Public Class frmAud_FecPlu
             cnnBDOpeBas.ConnectionString = modstrcnnBDOpe
             cnnBDOpeBas.Open()
 
+            ' The rows shown (filter and sort of the view) are taken first; writing the costs can re-sort the view.
+            Dim drVista(davVenta.Count - 1) As DataRow
+            For intI = 0 To davVenta.Count - 1 : drVista(intI) = davVenta(intI).Row : Next
             For intI = 0 To davVenta.Count - 1
                 PBar1.PerformStep()
                 Try
-                    dr1 = dasVenta.Tables("tblVenta").Rows(intI)
+                    dr1 = drVista(intI)
                     Try
                         strClave = dr1("aPlu")
                         decCan = dr1("aCan")
@@ -440,6 +443,9 @@ Public Class frmAud_FecPlu
     End Sub
 
     Private Sub Leer_Rec()
+        ' A PLU without a recipe must not keep the previous PLU's price and ideal %.
+        decPre = 0
+        decIde = 0
         Try
             strRec = "SELECT * FROM OpeRec WHERE OpeRec_Cve = @Cve"
             cmdRec = New SqlCommand(strRec, cnnBDOpe)
