@@ -30,6 +30,13 @@ Public Class VtaTotDiaTests
             frm.cmbDiaSem.SelectedIndex = 1          ' Lunes
             Assert.Equal("2", frm.lblDias.Text)
             Assert.Equal("2,500.00", frm.lblVtaNeta.Text)
+            ' Narrowing, then widening the range while a weekday is chosen totals the days shown
+            frm.cmbDiaSem.SelectedIndex = 0
+            frm.dtpFechaFin.Value = #3/3/2026#
+            frm.cmbDiaSem.SelectedIndex = 1
+            frm.dtpFechaFin.Value = #3/9/2026#
+            Assert.Equal("2", frm.lblDias.Text)
+            Assert.Equal("2,500.00", frm.lblVtaNeta.Text)
             frm.cmbDiaSem.SelectedIndex = 0
             frm.cmbDiaMes.SelectedIndex = 3          ' día 3
             Assert.Equal("1", frm.lblDias.Text)
@@ -38,16 +45,19 @@ Public Class VtaTotDiaTests
     End Sub
 
     <Fact>
-    Public Sub Imprimir_muestra_los_dias_y_registra_la_impresion()
+    Public Sub Imprimir_y_Grafica_muestran_los_dias_y_registran_la_impresion()
         Dim intAntes As Integer = Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count
         Using frm = Abrir()
-            Dim ventanas = ConVentanas(Sub() Boton(frm, 4))
-            Dim rpt = ventanas.Single().Reporte
-            Assert.IsType(Of cyrVtaTotDia)(rpt)
-            Assert.Equal(3, CType(rpt.Origen, DataTable).Rows.Count)
-            Assert.StartsWith("Ventas Del ", CStr(rpt.Parametros("RangoFechas")))
+            Dim ventanas = ConVentanas(Sub()
+                                           Boton(frm, 4)
+                                           Boton(frm, 6)
+                                       End Sub)
+            Assert.IsType(Of cyrVtaTotDia)(ventanas(0).Reporte)
+            Assert.IsType(Of cyrVtaTotDiaGraf)(ventanas(1).Reporte)
+            Assert.Equal(3, CType(ventanas(1).Reporte.Origen, DataTable).Rows.Count)
+            Assert.StartsWith("Ventas Del ", CStr(ventanas(0).Reporte.Parametros("RangoFechas")))
         End Using
-        Assert.Equal(intAntes + 1, Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count)
+        Assert.Equal(intAntes + 2, Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count)
     End Sub
 
 End Class
