@@ -8,78 +8,94 @@ CREATE TABLE IF NOT EXISTS OpeSeguridad (
   OpeSeg_Actividad VARCHAR(200) NOT NULL
 );
 
--- Recipe costs (frmAud_Recetario, frmAud_Auditar). Tables read with SELECT * by ordinal keep their
--- column order: OpePrm 1-6 and 26, OpeBas 1, 2, 5 and 9, OpeIns 1, OpeRec 11 and 12.
-CREATE TABLE IF NOT EXISTS OpePrm (
-  OpePrm_Cve CHAR(4) NOT NULL PRIMARY KEY,
-  OpePrm_UsoHer DECIMAL(18,4),
-  OpePrm_Ind DECIMAL(18,4),
-  OpePrm_Iva DECIMAL(18,4),
-  OpePrm_IvaInc CHAR(1),
-  OpePrm_PctoMin DECIMAL(18,4),
-  OpePrm_PctoMax DECIMAL(18,4),
-  OpePrm_MesOpe VARCHAR(2),
-  OpePrm_08 VARCHAR(20), OpePrm_09 VARCHAR(20), OpePrm_10 VARCHAR(20), OpePrm_11 VARCHAR(20), OpePrm_12 VARCHAR(20),
-  OpePrm_Tca DECIMAL(18,4),
-  OpePrm_14 VARCHAR(20), OpePrm_15 VARCHAR(20), OpePrm_16 VARCHAR(20), OpePrm_17 VARCHAR(20),
-  OpePrm_AlmCom VARCHAR(3),
-  OpePrm_AlmVta VARCHAR(3),
-  OpePrm_Adu VARCHAR(20),
-  OpePrm_CtaIva VARCHAR(20),
-  OpePrm_NomCtaIva VARCHAR(60),
-  OpePrm_Tipo VARCHAR(20),
-  OpePrm_CtaComPrv VARCHAR(20),
-  OpePrm_NomComPrv VARCHAR(60),
-  OpePrm_VecCom VARCHAR(100)
-);
-
--- Supplies: key = kind (1 raw material, 2 labour, 3 equipment) + 5 digits.
+-- Supplies: raw material (key 1xxxxx), labour (2xxxxx), equipment (3xxxxx). Read by ordinal: 1 = name.
 CREATE TABLE IF NOT EXISTS OpeIns (
   OpeIns_Cve CHAR(6) NOT NULL PRIMARY KEY,
-  OpeIns_Des VARCHAR(60),
-  OpeIns_Uco VARCHAR(10),
-  OpeIns_Pco DECIMAL(18,4)
+  OpeIns_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeIns_Uco VARCHAR(10) NOT NULL DEFAULT '',
+  OpeIns_Pco DECIMAL(18,4) NOT NULL DEFAULT 0
 );
 
--- Basics (key "4" + 5 digits); OpeBas_Fr is the yield of one batch, OpeBas_Pco its stored unit cost.
+-- Basics (key 4xxxxx), read by ordinal: 1 name, 2 unit, 5 image file, 9 yield factor Fr.
 CREATE TABLE IF NOT EXISTS OpeBas (
   OpeBas_Cve CHAR(6) NOT NULL PRIMARY KEY,
-  OpeBas_Des VARCHAR(60),
-  OpeBas_Uni VARCHAR(10),
-  OpeBas_Gpo CHAR(3),
-  OpeBas_Sel VARCHAR(100),
-  OpeBas_Img VARCHAR(100),
-  OpeBas_Pco DECIMAL(18,4),
-  OpeBas_Pde DECIMAL(18,4),
-  OpeBas_Tip INT,
-  OpeBas_Fr DECIMAL(18,4)
+  OpeBas_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeBas_Uni VARCHAR(10) NOT NULL DEFAULT '',
+  OpeBas_Gpo CHAR(3) NOT NULL DEFAULT '',
+  OpeBas_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeBas_Img VARCHAR(100) NOT NULL DEFAULT '',
+  OpeBas_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Fr DECIMAL(18,4) NOT NULL DEFAULT 1
 );
 
--- Recipes (key "5" + PLU).
-CREATE TABLE IF NOT EXISTS OpeRec (
-  OpeRec_Cve CHAR(6) NOT NULL PRIMARY KEY,
-  OpeRec_Des VARCHAR(60),
-  OpeRec_Uni VARCHAR(10),
-  OpeRec_Gpo CHAR(3),
-  OpeRec_Sel VARCHAR(100),
-  OpeRec_Img VARCHAR(100),
-  OpeRec_Tip INT,
-  OpeRec_Pmi DECIMAL(18,4),
-  OpeRec_Pc2 DECIMAL(18,4),
-  OpeRec_Fr DECIMAL(18,4),
-  OpeRec_Obs VARCHAR(100),
-  OpeRec_Ven DECIMAL(18,4),
-  OpeRec_Pc1 DECIMAL(18,4)
-);
-
--- Lines of a recipe or a basic (OpeCdx_Cve = the owner's key, OpeCdx_Ins = supply or basic).
+-- Composition lines of recipes (owner 5+PLU) and basics (owner 4xxxxx): supply or basic, quantity, % waste.
 CREATE TABLE IF NOT EXISTS OpeCdx (
   OpeCdx_Cve CHAR(6) NOT NULL,
   OpeCdx_Ins CHAR(6) NOT NULL,
-  OpeCdx_Vol DECIMAL(18,4),
-  OpeCdx_Pde DECIMAL(18,4),
+  OpeCdx_Vol DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeCdx_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
   PRIMARY KEY (OpeCdx_Cve, OpeCdx_Ins)
 );
+
+-- Composition lines with the supply's or basic's name, unit and unit cost (a basic's stored OpeBas_Pco).
+CREATE OR REPLACE VIEW vwCdx AS
+  SELECT OpeCdx_Cve AS aCve, OpeCdx_Ins AS aIns, COALESCE(OpeIns_Des, OpeBas_Des) AS aDes, OpeCdx_Vol AS aVol,
+         COALESCE(OpeIns_Uco, OpeBas_Uni) AS aUni, COALESCE(OpeIns_Pco, OpeBas_Pco) AS aPan, OpeCdx_Pde AS aPde,
+         OpeCdx_Vol * (1 + OpeCdx_Pde / 100) * COALESCE(OpeIns_Pco, OpeBas_Pco) AS aExt,
+         COALESCE(OpeBas_Img, '') AS aImg
+  FROM OpeCdx LEFT JOIN OpeIns ON OpeIns_Cve = OpeCdx_Ins LEFT JOIN OpeBas ON OpeBas_Cve = OpeCdx_Ins;
+
+-- Recipes (key "5" + PLU), read by ordinal: 11 sale price, 12 ideal cost %.
+CREATE TABLE IF NOT EXISTS OpeRec (
+  OpeRec_Cve CHAR(6) NOT NULL PRIMARY KEY,
+  OpeRec_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeRec_Uni VARCHAR(10) NOT NULL DEFAULT '',
+  OpeRec_Gpo CHAR(3) NOT NULL DEFAULT '',
+  OpeRec_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeRec_Img VARCHAR(100) NOT NULL DEFAULT '',
+  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpeRec_Tip INT NOT NULL DEFAULT 0,
+  OpeRec_Ven DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0
+);
+
+-- Operation parameters, one row per key ('0001'), read by ordinal: 1 tool use %, 2 overheads %, 3 IVA %,
+-- 4 IVA included ('0'/'1'), 5/6 min/max variance %, 7 operating month, 13 exchange rate, 18-25 stores and
+-- accounts, 26 VecCom, 32 VecFac. Unnamed positions are kept as OpePrm_nn.
+CREATE TABLE IF NOT EXISTS OpePrm (
+  OpePrm_Cve CHAR(4) NOT NULL PRIMARY KEY,
+  OpePrm_UsoHer DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_Ind DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_Iva DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_IvaInc CHAR(1) NOT NULL DEFAULT '0',
+  OpePrm_PctoMin DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_PctoMax DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpePrm_MesOpe VARCHAR(2) NOT NULL DEFAULT '01',
+  OpePrm_08 VARCHAR(50) NULL, OpePrm_09 VARCHAR(50) NULL, OpePrm_10 VARCHAR(50) NULL,
+  OpePrm_11 VARCHAR(50) NULL, OpePrm_12 VARCHAR(50) NULL,
+  OpePrm_Tca DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpePrm_14 VARCHAR(50) NULL, OpePrm_15 VARCHAR(50) NULL, OpePrm_16 VARCHAR(50) NULL, OpePrm_17 VARCHAR(50) NULL,
+  OpePrm_AlmCom CHAR(3) NOT NULL DEFAULT '001',
+  OpePrm_AlmVta CHAR(3) NOT NULL DEFAULT '001',
+  OpePrm_Adu VARCHAR(50) NOT NULL DEFAULT '',
+  OpePrm_CtaIva VARCHAR(20) NOT NULL DEFAULT '',
+  OpePrm_NomCtaIva VARCHAR(60) NOT NULL DEFAULT '',
+  OpePrm_Tipo VARCHAR(10) NOT NULL DEFAULT '',
+  OpePrm_CtaComPrv VARCHAR(20) NOT NULL DEFAULT '',
+  OpePrm_NomComPrv VARCHAR(60) NOT NULL DEFAULT '',
+  OpePrm_VecCom VARCHAR(100) NOT NULL DEFAULT '',
+  OpePrm_27 VARCHAR(50) NULL, OpePrm_28 VARCHAR(50) NULL, OpePrm_29 VARCHAR(50) NULL,
+  OpePrm_30 VARCHAR(50) NULL, OpePrm_31 VARCHAR(50) NULL,
+  OpePrm_VecFac VARCHAR(100) NOT NULL DEFAULT ''
+);
+
+-- Recipe costs (frmAud_Recetario, frmAud_Auditar): production groups, PLUs, recipe types and the views.
 
 -- Production groups: OpeGpo_Ins is the supply the group produces, OpeStk its stock lines.
 CREATE TABLE IF NOT EXISTS OpeGpo (
@@ -135,13 +151,6 @@ CREATE OR REPLACE VIEW vwRec AS
          CAST(0 AS DECIMAL(18,4)) AS aVei, CAST(0 AS DECIMAL(18,4)) AS aVi1, CAST(0 AS DECIMAL(18,4)) AS aVi2,
          CAST('0' AS CHAR(1)) AS aFil
   FROM OpeRec;
-
--- Lines of recipes and basics with the supply's (or basic's) name, unit and price.
-CREATE OR REPLACE VIEW vwCdx AS
-  SELECT OpeCdx_Cve AS aCve, OpeCdx_Ins AS aIns, COALESCE(OpeIns_Des, OpeBas_Des) AS aDes, OpeCdx_Vol AS aVol,
-         COALESCE(OpeIns_Uco, OpeBas_Uni) AS aUni, COALESCE(OpeIns_Pco, OpeBas_Pco) AS aPan, OpeCdx_Pde AS aPde,
-         CAST(NULL AS DECIMAL(18,4)) AS aExt, CAST(OpeBas_Img AS CHAR(100)) AS aImg
-  FROM OpeCdx LEFT JOIN OpeIns ON OpeIns_Cve = OpeCdx_Ins LEFT JOIN OpeBas ON OpeBas_Cve = OpeCdx_Ins;
 
 -- One row per recipe line with the recipe's name, group, selection and picture, for the printout.
 CREATE OR REPLACE VIEW vwRecRec AS
