@@ -1,0 +1,148 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' Lookup dialog for grupos (vwGpo); the chosen key is returned through modClaveGpo, which is "" when the
+''' dialog closes without a pick.
+''' </summary>
+Public Class frmAud_ConsultaGrupos
+
+    Public Sub New()
+        MyBase.New()
+
+        'El Diseñador de Windows Forms requiere esta llamada.
+        InitializeComponent()
+
+    End Sub
+
+    Private claExhibeLogo As New claseExhibeLogo
+    Private cnnBDOpe As New SqlClient.SqlConnection
+    Private dapGpo As New SqlClient.SqlDataAdapter
+    Private dasGpo As New DataSet
+    Private strGpo As String
+    Private davGpo As New DataView
+    Private frmImp As New frmAud_ImpReportes
+
+    Private Sub frmAud_ConsultaGrupos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        claExhibeLogo.clase_ExhibeLogo()
+        PicLogo.Image = claExhibeLogo.clase_imgLogo
+        txtNombre.Text = ""
+        Call Exhibe_grid()
+        Call Tool_tips()
+        modStrSort = ""
+        txtNombre.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Callers keep one instance and show it again, and Load runs only the first time, so the key is
+    ''' cleared on every showing: closing without a pick leaves it "".
+    ''' </summary>
+    Private Sub frmAud_ConsultaGrupos_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        If Me.Visible Then
+            modClaveGpo = ""
+            ' With modStaRep = 1 the dialog only browses: the return button is disabled.
+            tbaPrincipal.Buttons(1).Enabled = (modStaRep <> 1)
+        End If
+    End Sub
+
+    Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
+        ' Index 0 and 2 are separators; 1 is Insertar and 3 is Imprimir.
+        Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
+            Case 1
+                If (Me.grdGpo.CurrentRowIndex <> -1) Then
+                    Asigna_campos()
+                    Me.Close()
+                End If
+            Case 3          'Imprime el Reporte
+                Try
+                    modRep = 7
+                    modDataView = davGpo
+                    frmImp.ShowDialog()
+                    strTipo = "R"
+                    strActividad = "Reporte: Catálogo de Grupos"
+                    Call Registra_seguridad()
+                Catch excError As Exception
+
+                End Try
+        End Select
+    End Sub
+
+    Private Sub grdGpo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdGpo.Click
+        If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+            Me.grdGpo.Select(Me.grdGpo.CurrentRowIndex)
+        End If
+    End Sub
+
+    Private Sub grdGpo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdGpo.DoubleClick
+        If (Me.grdGpo.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+            Call Asigna_campos()
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
+        Call Procesa_grid()
+    End Sub
+
+    Private Sub Procesa_grid()
+        Call Ejecuta_Proceso()
+        Me.grdGpo.DataSource = davGpo
+        If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+            Me.grdGpo.Select(0)
+        End If
+    End Sub
+
+    Private Sub Ejecuta_Proceso()
+        Dim strFiltro As String
+        ' Prefix match on the name.
+        strFiltro = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        davGpo.RowFilter = strFiltro
+        modStrFiltro = strFiltro
+    End Sub
+
+    Private Sub Asigna_campos()
+        modClaveGpo = davGpo(grdGpo.CurrentRowIndex)("aCve").ToString().Trim()
+    End Sub
+
+    Private Sub Tool_tips()
+        ToolTip1.SetToolTip(grdGpo, "Doble click en registro para insertar" & Chr(13) & "Click en columna para ordenar")
+    End Sub
+
+    Private Sub Exhibe_grid()
+        Try
+            'Obtiene datos
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+            strGpo = "SELECT * FROM vwGpo ORDER BY aCve"
+            dapGpo = New SqlClient.SqlDataAdapter(strGpo, cnnBDOpe)
+            dasGpo = New DataSet
+            dapGpo.Fill(dasGpo, "tblGrid") 'Crea una Tabla Interna llamada "tblGrid"
+            If Not dasGpo Is Nothing Then
+                grdGpo.DataSource = dasGpo.Tables("tblGrid")
+                davGpo = dasGpo.Tables("tblGrid").DefaultView
+                If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                    grdGpo.Select(0)
+                End If
+            End If
+
+        Catch excError As Exception
+            MessageBox.Show(excError.Message.ToString, "Error", _
+            MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            dapGpo.Dispose()
+            dasGpo.Dispose()
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
+    End Sub
+
+    '*** Prepara la cadena para registros ***
+    Private Function PreparaStr(ByVal strValor As String) As String
+        If strValor.Trim = "" Then
+            Return "NULL"
+        Else
+            strValor = Replace(strValor, "'", "''")
+            Return "'" & strValor.Trim & "'"
+        End If
+    End Function
+
+End Class
