@@ -7,12 +7,24 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuInvCom As New MenuItem("&Inventarios y compras")
+    Friend WithEvents mnuInvFisAnu As New MenuItem("Inventario físico anual")
+    Friend WithEvents mnuEntAnu As New MenuItem("Entradas anuales")
+    Friend WithEvents mnuSalAnu As New MenuItem("Salidas anuales")
+    Friend WithEvents mnuTraAnu As New MenuItem("Traspasos anuales")
+    Friend WithEvents mnuMovAnu As New MenuItem("Movimiento anual de almacenes")
+    Friend WithEvents mnuComSug As New MenuItem("Compra sugerida")
+    Friend WithEvents mnuComIns As New MenuItem("Compra anual por insumo")
+    Friend WithEvents mnuComPrv As New MenuItem("Compra anual por proveedor")
+    Friend WithEvents mnuComGpo As New MenuItem("Compra anual por grupo")
+    Friend WithEvents mnuComTip As New MenuItem("Compra anual por tipo")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuSalir})
+        mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -25,6 +37,55 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    ''' <summary>Inventarios y compras anuales: el reporte (modRep) elige el contenido de la forma.</summary>
+    Private Sub AbrirAnual(ByVal frmForma As Form, ByVal intRep As Integer)
+        modRep = intRep
+        modStaRep = 0
+        modTip = 5          ' cmbTip en "Todos"
+        modDias = "30"      ' días de la compra sugerida
+        Abrir(frmForma)
+    End Sub
+
+    Private Sub mnuInvFisAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuInvFisAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 61)
+    End Sub
+
+    Private Sub mnuEntAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEntAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 37)
+    End Sub
+
+    Private Sub mnuSalAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 40)
+    End Sub
+
+    Private Sub mnuTraAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTraAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 44)
+    End Sub
+
+    Private Sub mnuMovAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuMovAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 45)
+    End Sub
+
+    Private Sub mnuComSug_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComSug.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 28)
+    End Sub
+
+    Private Sub mnuComIns_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComIns.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 79)
+    End Sub
+
+    Private Sub mnuComPrv_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComPrv.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 86)
+    End Sub
+
+    Private Sub mnuComGpo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComGpo.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 31)
+    End Sub
+
+    Private Sub mnuComTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComTip.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 32)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click
