@@ -364,7 +364,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 davCdx2.RowFilter = strFiltro
                 modConcepto = txtNum.Text & " " & strNomNum
                 Select Case modRep
-                    Case 34
+                    Case 61
                         ' Exceptions are swallowed, and the audit entry below is still written.
                         Try
 
@@ -372,7 +372,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
                             modRep = 36
                             modDataView = davCdx2
                             frmImp.ShowDialog()
-                            modRep = 34
+                            modRep = 61
                             strFiltro = strFiltroA
                             davCdx.RowFilter = strFiltro
                             grdCdx.Select(intS)
@@ -432,7 +432,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
             Case 10 'Cambiar
                 Select Case modRep
-                    Case 34
+                    Case 61
                         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
                         Cargar_InventarioFisicoAnual()
                         Procesa_grid()

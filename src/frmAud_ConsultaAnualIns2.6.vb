@@ -346,7 +346,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         ' chkImp switches between quantities and costs. Salidas and Traspasos call the same
         ' loaders as Entradas here, and only the caption differs.
         Select Case ModRep
-            Case 34 'Inventario Físico Anual
+            Case 61 'Inventario Físico Anual
                 If chkImp.Checked = False Then
                     Me.Text = "Sistema de Inventarios - Inventario Físico Anual"
                     Cargar_InventarioFisicoAnual()

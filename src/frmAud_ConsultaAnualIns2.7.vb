@@ -314,9 +314,9 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
         grdCdx.DataSource = davCdx
-        ' A CurrentRowIndex of -1 means the filtered view is empty. Otherwise the first row is
-        ' selected and its fields are published.
-        If grdCdx.CurrentRowIndex <> -1 Then
+        ' An empty filtered view selects nothing (Mono's grid reports row 0, not -1, when empty).
+        ' Otherwise the first row is selected and its fields are published.
+        If davCdx.Count > 0 Then
             grdCdx.CurrentRowIndex = 0
             grdCdx.Select(0)
             Asigna_campos()
@@ -686,9 +686,9 @@ Partial Public Class frmAud_ConsultaAnualIns2
         cmbTip.SelectedIndex = modTip
         Select Case modRep
             Case 37 'proveedores
-                cmbMov.SelectedIndex = 8
-            Case 40 'clientes
                 cmbMov.SelectedIndex = 6
+            Case 40 'clientes
+                cmbMov.SelectedIndex = 8
             ' Index 3 is the transfer movement in either list ("Traspasos-E" or "Traspasos-S").
             ' The combo is left disabled so the movement stays fixed for this report.
             Case 44

@@ -48,7 +48,7 @@ Public Class frmAud_ConsultaGrupos
         ' Index 0 and 2 are separators; 1 is Insertar and 3 is Imprimir.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 1
-                If (Me.grdGpo.CurrentRowIndex <> -1) Then
+                If (davGpo.Count > 0) Then
                     Asigna_campos()
                     Me.Close()
                 End If
@@ -67,13 +67,13 @@ Public Class frmAud_ConsultaGrupos
     End Sub
 
     Private Sub grdGpo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdGpo.Click
-        If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davGpo.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdGpo.Select(Me.grdGpo.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdGpo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdGpo.DoubleClick
-        If (Me.grdGpo.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+        If (davGpo.Count > 0) And tbaPrincipal.Buttons(1).Enabled Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -86,7 +86,7 @@ Public Class frmAud_ConsultaGrupos
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
         Me.grdGpo.DataSource = davGpo
-        If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davGpo.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdGpo.Select(0)
         End If
     End Sub
@@ -119,7 +119,7 @@ Public Class frmAud_ConsultaGrupos
             If Not dasGpo Is Nothing Then
                 grdGpo.DataSource = dasGpo.Tables("tblGrid")
                 davGpo = dasGpo.Tables("tblGrid").DefaultView
-                If (Me.grdGpo.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                If (davGpo.Count > 0) Then 'Proteje grid cuando esta vacío
                     grdGpo.Select(0)
                 End If
             End If

@@ -46,7 +46,7 @@ Public Class frmAud_ConsultaSelecciones
         ' Index 0 and 2 are separators; 1 is Insertar and 3 is Imprimir.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 1
-                If (Me.grdSel.CurrentRowIndex <> -1) Then
+                If (davSel.Count > 0) Then
                     Asigna_campos()
                     Me.Close()
                 End If
@@ -65,13 +65,13 @@ Public Class frmAud_ConsultaSelecciones
     End Sub
 
     Private Sub grdSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdSel.Click
-        If (Me.grdSel.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davSel.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdSel.Select(Me.grdSel.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdSel_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdSel.DoubleClick
-        If (Me.grdSel.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+        If (davSel.Count > 0) And tbaPrincipal.Buttons(1).Enabled Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -84,7 +84,7 @@ Public Class frmAud_ConsultaSelecciones
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
         Me.grdSel.DataSource = davSel
-        If (Me.grdSel.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davSel.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdSel.Select(0)
         End If
     End Sub
@@ -117,7 +117,7 @@ Public Class frmAud_ConsultaSelecciones
             If Not dasSel Is Nothing Then
                 grdSel.DataSource = dasSel.Tables("tblGrid")
                 davSel = dasSel.Tables("tblGrid").DefaultView
-                If (Me.grdSel.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                If (davSel.Count > 0) Then 'Proteje grid cuando esta vacío
                     grdSel.Select(0)
                 End If
             End If

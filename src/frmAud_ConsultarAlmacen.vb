@@ -48,7 +48,7 @@ Public Class frmAud_ConsultarAlmacen
         ' Index 0 and 2 are separators; 1 is Insertar and 3 is Imprimir.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 1
-                If (Me.grdAlm.CurrentRowIndex <> -1) Then
+                If (davAlm.Count > 0) Then
                     Asigna_campos()
                     Me.Close()
                 End If
@@ -67,13 +67,13 @@ Public Class frmAud_ConsultarAlmacen
     End Sub
 
     Private Sub grdAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAlm.Click
-        If (Me.grdAlm.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davAlm.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdAlm.Select(Me.grdAlm.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdAlm_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAlm.DoubleClick
-        If (Me.grdAlm.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+        If (davAlm.Count > 0) And tbaPrincipal.Buttons(1).Enabled Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -86,7 +86,7 @@ Public Class frmAud_ConsultarAlmacen
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
         Me.grdAlm.DataSource = davAlm
-        If (Me.grdAlm.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davAlm.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdAlm.Select(0)
         End If
     End Sub
@@ -119,7 +119,7 @@ Public Class frmAud_ConsultarAlmacen
             If Not dasAlm Is Nothing Then
                 grdAlm.DataSource = dasAlm.Tables("tblGrid")
                 davAlm = dasAlm.Tables("tblGrid").DefaultView
-                If (Me.grdAlm.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                If (davAlm.Count > 0) Then 'Proteje grid cuando esta vacío
                     grdAlm.Select(0)
                 End If
             End If

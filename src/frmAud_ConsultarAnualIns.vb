@@ -448,6 +448,7 @@ Public Class frmAud_ConsultarAnualIns
                         modRep = 28
                         modDataView = davCdx
                         frmImp.ShowDialog()
+                        modDias = cmbDias.SelectedItem.ToString
 
                     Case 79 ' Compras por insumo
                         strMsg = "Compra Anual por Insumo"
@@ -755,7 +756,7 @@ Public Class frmAud_ConsultarAnualIns
                             Case 11
                                 strMes = "Diciembre"
                         End Select
-                        modFiltros = "Compras a " & strMes & " del " & modAno
+                        modFiltro = "Compras a " & strMes & " del " & modAno
                         strFilSta = "(aSta = " & PreparaStr("1") & ")"
                         davCdxSie.RowFilter = strFilSta
                         modDataView = davCdxSie
@@ -1385,9 +1386,9 @@ Public Class frmAud_ConsultarAnualIns
         ' Procesa filtro
         Ejecuta_Filtro()
         ' The data source is reassigned after each refilter, and the first visible row is selected
-        ' when any remain.
+        ' when any remain (counted on the view: Mono's grid reports row 0, not -1, when empty).
         grdCdx.DataSource = davCdx
-        If grdCdx.CurrentRowIndex <> -1 Then
+        If davCdx.Count > 0 Then
             ' Asigna campos
             grdCdx.Select(0)
         End If

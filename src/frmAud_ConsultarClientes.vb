@@ -45,7 +45,7 @@ Public Class frmAud_ConsultarClientes
         ' Index 0 and 2 are separators; 1 is Insertar.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 1
-                If (Me.grdCli.CurrentRowIndex <> -1) Then
+                If (davCli.Count > 0) Then
                     Asigna_campos()
                     Me.Close()
                 End If
@@ -53,13 +53,13 @@ Public Class frmAud_ConsultarClientes
     End Sub
 
     Private Sub grdCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCli.Click
-        If (Me.grdCli.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davCli.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdCli.Select(Me.grdCli.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdCli_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCli.DoubleClick
-        If (Me.grdCli.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+        If (davCli.Count > 0) And tbaPrincipal.Buttons(1).Enabled Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -72,7 +72,7 @@ Public Class frmAud_ConsultarClientes
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
         Me.grdCli.DataSource = davCli
-        If (Me.grdCli.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davCli.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdCli.Select(0)
         End If
     End Sub
@@ -105,7 +105,7 @@ Public Class frmAud_ConsultarClientes
             If Not dasCli Is Nothing Then
                 grdCli.DataSource = dasCli.Tables("tblGrid")
                 davCli = dasCli.Tables("tblGrid").DefaultView
-                If (Me.grdCli.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                If (davCli.Count > 0) Then 'Proteje grid cuando esta vacío
                     grdCli.Select(0)
                 End If
             End If

@@ -45,7 +45,7 @@ Public Class frmAud_ConsultarProveedores
         ' Index 0 and 2 are separators; 1 is Insertar.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 1
-                If (Me.grdPrv.CurrentRowIndex <> -1) Then
+                If (davPrv.Count > 0) Then
                     Asigna_campos()
                     Me.Close()
                 End If
@@ -53,13 +53,13 @@ Public Class frmAud_ConsultarProveedores
     End Sub
 
     Private Sub grdPrv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdPrv.Click
-        If (Me.grdPrv.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davPrv.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdPrv.Select(Me.grdPrv.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdPrv_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdPrv.DoubleClick
-        If (Me.grdPrv.CurrentRowIndex <> -1) And tbaPrincipal.Buttons(1).Enabled Then
+        If (davPrv.Count > 0) And tbaPrincipal.Buttons(1).Enabled Then
             Call Asigna_campos()
             Me.Close()
         End If
@@ -72,7 +72,7 @@ Public Class frmAud_ConsultarProveedores
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
         Me.grdPrv.DataSource = davPrv
-        If (Me.grdPrv.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+        If (davPrv.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdPrv.Select(0)
         End If
     End Sub
@@ -105,7 +105,7 @@ Public Class frmAud_ConsultarProveedores
             If Not dasPrv Is Nothing Then
                 grdPrv.DataSource = dasPrv.Tables("tblGrid")
                 davPrv = dasPrv.Tables("tblGrid").DefaultView
-                If (Me.grdPrv.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío
+                If (davPrv.Count > 0) Then 'Proteje grid cuando esta vacío
                     grdPrv.Select(0)
                 End If
             End If

@@ -73,6 +73,8 @@ Public Module Ayudante
                                  For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                      If Not frm.Modal Then Continue For
                                      Dim v As New Ventana With {.Titulo = frm.Text, .Texto = String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text))}
+                                     Dim fiMsg = frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                     If fiMsg IsNot Nothing Then v.Texto = CStr(fiMsg.GetValue(frm)) & " " & v.Texto
                                      Dim visor = TryCast(If(frm.GetType().GetField("_CrystalReportViewer1", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(frm), Nothing), CrystalDecisions.Windows.Forms.CrystalReportViewer)
                                      If visor IsNot Nothing Then v.Reporte = TryCast(visor.ReportSource, ReportDocument)
                                      lista.Add(v)
