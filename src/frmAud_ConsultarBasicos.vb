@@ -24,11 +24,18 @@ Public Class frmAud_ConsultarBasicos
     Private Sub frmAud_ConsultarBasicos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
-        modClaveBas = ""
         txtNombre.Text = ""
         Call Exhibe_grid()
         ToolTip1.SetToolTip(grdBas, "Doble click en registro para insertar" & Chr(13) & "Click en columna para ordenar")
         txtNombre.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The caller keeps one instance and shows it again: the key is cleared on every showing, so
+    ''' closing without a pick leaves it "".
+    ''' </summary>
+    Private Sub frmAud_ConsultarBasicos_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        If Me.Visible Then modClaveBas = ""
     End Sub
 
     Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick

@@ -6,11 +6,11 @@ Public Class CostosTests
 
     Public Sub New()
         Iniciar()
-        For Each strTabla In {"OpePrm", "OpeIns", "OpeBas", "OpeRec", "OpeCdx", "OpeGpo", "OpeStk", "OpePlu"}
+        For Each strTabla In {"OpePrm", "OpeIns", "OpeBas", "OpeRec", "OpeCdx", "OpeGpo", "OpeStk", "OpePlu", "OpeSel"}
             Sql(modstrBDOpe, "DELETE FROM " & strTabla)
         Next
         Sql(modstrBDOpe, "INSERT INTO OpePrm (OpePrm_Cve, OpePrm_UsoHer, OpePrm_Ind, OpePrm_Iva, OpePrm_PctoMin, OpePrm_PctoMax, OpePrm_VecCom) VALUES ('0001', 3, 10, 16, 20, 40, @p0)", StrDup(74, "0") & "1")
-        Sql(modstrBDOpe, "INSERT INTO OpeIns VALUES ('100001','Harina','kg',20), ('100002','Azucar','kg',30), ('100003','Leche','lt',18), ('100004','Salsa','lt',25), ('200001','Cocinero','hr',50), ('300001','Horno','hr',10)")
+        Sql(modstrBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco) VALUES ('100001','Harina','kg',20), ('100002','Azucar','kg',30), ('100003','Leche','lt',18), ('100004','Salsa','lt',25), ('200001','Cocinero','hr',50), ('300001','Horno','hr',10)")
         Sql(modstrBDOpe, "INSERT INTO OpeBas (OpeBas_Cve, OpeBas_Des, OpeBas_Uni, OpeBas_Img, OpeBas_Fr) VALUES ('400001','Masa base','kg','masa.png',4)")
         Sql(modstrBDOpe, "INSERT INTO OpeRec (OpeRec_Cve, OpeRec_Des, OpeRec_Uni, OpeRec_Gpo, OpeRec_Sel, OpeRec_Img, OpeRec_Tip, OpeRec_Pmi, OpeRec_Ven, OpeRec_Pc1, OpeRec_Pc2) VALUES " &
             "('511111','Sopa del dia','pza','001','0010','sopa.png',0,0,0,0,0), ('512345','Pastel','pza','001','1010','pastel.png',0,5,100,30,35), ('554321','Limonada','vso','002','0100','',1,0,50,25,0)")
@@ -19,7 +19,9 @@ Public Class CostosTests
             "('512345','400001',0.5,10), ('512345','100002',0.2,0), ('512345','200001',0.5,0), ('512345','300001',1,0), " &
             "('554321','100002',0.1,0), ('511111','100003',0.3,0), ('511111','100004',0.1,0)")
         ' Salsa is produced by group 010 from harina and leche.
-        Sql(modstrBDOpe, "INSERT INTO OpeGpo VALUES ('010','Produccion salsa','100004',2)")
+        Sql(modstrBDOpe, "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc, OpeGpo_Ins, OpeGpo_Can) VALUES ('010','Produccion salsa','100004',2)")
+        Sql(modstrBDOpe, "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('001','Cocina'), ('002','Barra')")
+        Sql(modstrBDOpe, "INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Desc) VALUES ('001','Menu del dia'), ('003','Temporada')")
         Sql(modstrBDOpe, "INSERT INTO OpeStk VALUES ('010','100001',0,1.5), ('010','100003',0,0.5)")
         Sql(modstrBDOpe, "INSERT INTO OpePlu VALUES ('12345','Pastel',100,100), ('54321','Limonada',50,50), ('22222','Cafe',20,20), ('91234','Cargo',1,1), ('1234','Corto',1,1)")
         Leer_Parametros()
@@ -137,24 +139,32 @@ Public Class CostosTests
     End Sub
 
     <Fact>
-    Public Sub Las_consultas_de_insumos_y_basicos_llenan_la_clave()
+    Public Sub Las_cuatro_consultas_del_menu_contextual_llenan_su_campo()
         Using frm = Recetario()
+            ' Each lookup: pick the second row of its grid (the only one of Básicos) and press Insertar.
             Dim Elegir = Sub(dlg As Form)
-                             Dim grd = Campo(dlg, If(TypeOf dlg Is frmAud_ConsultarBasicos, "_grdBas", "_grdIns"))
-                             grd.CurrentRowIndex = grd.DataSource.Count - 1
+                             Dim grd = Campo(dlg, "_" & {"grdIns", "grdBas", "grdGpo", "grdSel"}.First(Function(n) dlg.GetType().GetField("_" & n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) IsNot Nothing))
+                             grd.CurrentRowIndex = 1
                              Boton(dlg, 1)
                          End Sub
-            ConVentanas(Sub() Invocar(frm, "mnuIns_Click", Nothing, EventArgs.Empty))
-            Assert.Equal("", modClaveIns)
-            Assert.Equal("", frm.txtIns.Text)
             ConVentanas(Sub() Invocar(frm, "mnuIns_Click", Nothing, EventArgs.Empty), Elegir)
-            Assert.Equal("300001", modClaveIns)                  ' the last supply: Horno
-            Assert.Equal("3", frm.txtTip.Text)
-            Assert.Equal("512345", Claves(frm))
+            Assert.Equal("100002", modClaveIns)                  ' Azucar
+            Assert.Equal({"1", "00002"}, {frm.txtTip.Text, frm.txtIns.Text})
+            Assert.Equal("512345,554321", Claves(frm))
+            ConVentanas(Sub() Invocar(frm, "mnuIns_Click", Nothing, EventArgs.Empty))
+            Assert.Equal("", modClaveIns)                        ' closed without a pick
+            Assert.Equal("", frm.txtIns.Text)
             ConVentanas(Sub() Invocar(frm, "mnuBas_Click", Nothing, EventArgs.Empty), Elegir)
-            Assert.Equal("4", frm.txtTip.Text)
-            Assert.Equal("00001", frm.txtIns.Text)
+            Assert.Equal({"4", "00001"}, {frm.txtTip.Text, frm.txtIns.Text})
             Assert.Equal("512345", Claves(frm))
+            Boton(frm, 2)
+            ConVentanas(Sub() Invocar(frm, "mnuGpo_Click", Nothing, EventArgs.Empty), Elegir)
+            Assert.Equal("002", frm.txtGpo.Text)
+            Assert.Equal("554321", Claves(frm))
+            frm.txtGpo.Text = ""
+            ConVentanas(Sub() Invocar(frm, "mnuSel_Click", Nothing, EventArgs.Empty), Elegir)
+            Assert.Equal("003", frm.txtSel.Text)                 ' third flag of aSel
+            Assert.Equal("511111,512345", Claves(frm))
         End Using
     End Sub
 
