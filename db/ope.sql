@@ -8,17 +8,29 @@ CREATE TABLE IF NOT EXISTS OpeSeguridad (
   OpeSeg_Actividad VARCHAR(200) NOT NULL
 );
 
--- Basics (key 4xxxxx), read by ordinal: 1 name, 2 unit, 5 image file, 9 yield factor Fr.
+-- Supplies (aTip = position in vwTipos, aSel = '0'/'1' flags by selection number, aGpo = OpeGpo key).
+CREATE TABLE IF NOT EXISTS OpeIns (
+  OpeIns_Cve VARCHAR(15) NOT NULL PRIMARY KEY,
+  OpeIns_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeIns_Uco VARCHAR(10) NOT NULL DEFAULT '',
+  OpeIns_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeIns_Tip INT NOT NULL DEFAULT 0,
+  OpeIns_Sel VARCHAR(100) NOT NULL DEFAULT '',
+  OpeIns_Gpo CHAR(3) NOT NULL DEFAULT ''
+);
+
+-- Basics (key 4xxxxx), read by ordinal: 1 name, 2 unit, 5 image file, 9 yield factor Fr; OpeBas_Pco is the
+-- stored unit cost.
 CREATE TABLE IF NOT EXISTS OpeBas (
   OpeBas_Cve CHAR(6) NOT NULL PRIMARY KEY,
   OpeBas_Des VARCHAR(60) NOT NULL DEFAULT '',
   OpeBas_Uni VARCHAR(10) NOT NULL DEFAULT '',
   OpeBas_Gpo CHAR(3) NOT NULL DEFAULT '',
-  OpeBas_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeBas_Sel VARCHAR(100) NOT NULL DEFAULT '',
   OpeBas_Img VARCHAR(100) NOT NULL DEFAULT '',
-  OpeBas_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeBas_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
   OpeBas_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Tip INT NOT NULL DEFAULT 0,
   OpeBas_Fr DECIMAL(18,4) NOT NULL DEFAULT 1
 );
 
@@ -45,16 +57,15 @@ CREATE TABLE IF NOT EXISTS OpeRec (
   OpeRec_Des VARCHAR(60) NOT NULL DEFAULT '',
   OpeRec_Uni VARCHAR(10) NOT NULL DEFAULT '',
   OpeRec_Gpo CHAR(3) NOT NULL DEFAULT '',
-  OpeRec_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeRec_Sel VARCHAR(100) NOT NULL DEFAULT '',
   OpeRec_Img VARCHAR(100) NOT NULL DEFAULT '',
-  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
   OpeRec_Tip INT NOT NULL DEFAULT 0,
+  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpeRec_Obs VARCHAR(100) NOT NULL DEFAULT '',
   OpeRec_Ven DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0
+  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0
 );
 
 -- Catalogues of groups, selections, warehouses, clients and suppliers (the lookup dialogs list the
@@ -204,16 +215,6 @@ CREATE TABLE IF NOT EXISTS OpePrm (
   OpePrm_Iva3 DECIMAL(18,4) NOT NULL DEFAULT 0
 );
 
--- Supplies (aTip = position in vwTipos, aSel = '0'/'1' flags by selection number, aGpo = OpeGpo key).
-CREATE TABLE IF NOT EXISTS OpeIns (
-  OpeIns_Cve VARCHAR(15) NOT NULL PRIMARY KEY,
-  OpeIns_Des VARCHAR(60) NOT NULL DEFAULT '',
-  OpeIns_Uco VARCHAR(10) NOT NULL DEFAULT '',
-  OpeIns_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeIns_Tip INT NOT NULL DEFAULT 0,
-  OpeIns_Sel VARCHAR(100) NOT NULL DEFAULT '',
-  OpeIns_Gpo CHAR(3) NOT NULL DEFAULT ''
-);
 CREATE OR REPLACE VIEW vwTipos AS
   SELECT 0 AS aTip, 'Alimentos' AS aDes UNION ALL SELECT 1, 'Bebidas' UNION ALL SELECT 2, 'Suministros'
   UNION ALL SELECT 3, 'Servicios' UNION ALL SELECT 4, 'Otros';
@@ -317,3 +318,56 @@ CREATE OR REPLACE PROCEDURE sp_CompraMesGpo(IN pTip VARCHAR(1), IN pCve VARCHAR(
 CREATE OR REPLACE PROCEDURE sp_CompraMesTip(IN pTip VARCHAR(1), IN pCve VARCHAR(15), IN pMes VARCHAR(2), IN pCve2 VARCHAR(15))
   SELECT m.aCan, m.aExt FROM vwMov m JOIN OpeIns i ON i.OpeIns_Cve = m.aIns
   WHERE m.aTip = pTip AND i.OpeIns_Tip BETWEEN pCve AND pCve2 AND m.aMes = pMes;
+
+-- Recipe costs (frmAud_Recetario, frmAud_Auditar).
+CREATE TABLE IF NOT EXISTS OpeStk (
+  OpeStk_Gpo CHAR(3) NOT NULL,
+  OpeStk_Ins CHAR(6) NOT NULL,
+  OpeStk_Max DECIMAL(18,4),
+  OpeStk_Pes DECIMAL(18,4),
+  PRIMARY KEY (OpeStk_Gpo, OpeStk_Ins)
+);
+
+-- PLUs sold (the Auditar counts those without a recipe).
+CREATE TABLE IF NOT EXISTS OpePlu (
+  OpePlu_Plu VARCHAR(5) NOT NULL PRIMARY KEY,
+  OpePlu_Des VARCHAR(60),
+  OpePlu_Mo1 DECIMAL(18,4),
+  OpePlu_Mo2 DECIMAL(18,4)
+);
+
+CREATE OR REPLACE VIEW vwIns AS
+  SELECT OpeIns_Cve AS aCve, OpeIns_Des AS aDes, OpeIns_Uco AS aUni, OpeIns_Pco AS aPan,
+         CAST(LEFT(OpeIns_Cve, 1) AS INT) AS aSup
+  FROM OpeIns;
+
+CREATE OR REPLACE VIEW vwBas AS
+  SELECT OpeBas_Cve AS aCve, OpeBas_Des AS aDes, OpeBas_Uni AS aUni, OpeBas_Fr AS aFr
+  FROM OpeBas;
+
+-- Recipes with the columns the forms fill in (costs, percentages, aFil).
+CREATE OR REPLACE VIEW vwRec AS
+  SELECT OpeRec_Cve AS aCve, OpeRec_Des AS aDes, OpeRec_Uni AS aUni, OpeRec_Gpo AS aGpo, OpeRec_Sel AS aSel,
+         OpeRec_Tip AS aTip, COALESCE(OpeRec_Img, '') AS aImg, OpeRec_Pmi AS aPmi, OpeRec_Ven AS aVen,
+         OpeRec_Pc1 AS aPc1, OpeRec_Pc2 AS aPc2,
+         CAST(0 AS DECIMAL(18,4)) AS aCmp, CAST(0 AS DECIMAL(18,4)) AS aCmo, CAST(0 AS DECIMAL(18,4)) AS aCeq,
+         CAST(0 AS DECIMAL(18,4)) AS aCdi, CAST(0 AS DECIMAL(18,4)) AS aCmi, CAST(0 AS DECIMAL(18,4)) AS aCuh,
+         CAST(0 AS DECIMAL(18,4)) AS aCin, CAST(0 AS DECIMAL(18,4)) AS aCun, CAST(0 AS DECIMAL(18,4)) AS aPoc,
+         CAST(0 AS DECIMAL(18,4)) AS aVei, CAST(0 AS DECIMAL(18,4)) AS aVi1, CAST(0 AS DECIMAL(18,4)) AS aVi2,
+         CAST('0' AS CHAR(1)) AS aFil
+  FROM OpeRec;
+
+-- One row per recipe line with the recipe's name, group, selection and picture, for the printout.
+CREATE OR REPLACE VIEW vwRecRec AS
+  SELECT OpeRec_Cve AS aRec, OpeRec_Des AS aDre, OpeRec_Uni AS aUre, OpeRec_Gpo AS aGpo, OpeRec_Sel AS aSel,
+         OpeRec_Img AS aImg, aIns, aDes, aVol, aUni, aPan, aPde,
+         CAST(NULL AS CHAR(60)) AS aDin, CAST(NULL AS CHAR(10)) AS aUin, CAST(NULL AS BINARY(1)) AS aJpg
+  FROM OpeRec INNER JOIN vwCdx ON aCve = OpeRec_Cve;
+
+CREATE OR REPLACE VIEW vwBasRec AS
+  SELECT OpeCdx_Cve AS aBas, OpeCdx_Ins AS aIns FROM OpeCdx WHERE OpeCdx_Cve LIKE '4%';
+
+CREATE OR REPLACE VIEW vwPlu AS
+  SELECT OpePlu_Plu AS aPlu, OpePlu_Des AS aDes, LEFT(OpePlu_Plu, 1) AS aSup, LENGTH(TRIM(OpePlu_Plu)) AS aLen,
+         OpePlu_Mo1 AS aMo1, OpePlu_Mo2 AS aMo2
+  FROM OpePlu;

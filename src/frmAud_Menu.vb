@@ -22,6 +22,9 @@ Public Class frmAud_Menu
     Friend WithEvents mnuComPrv As New MenuItem("Compra anual por proveedor")
     Friend WithEvents mnuComGpo As New MenuItem("Compra anual por grupo")
     Friend WithEvents mnuComTip As New MenuItem("Compra anual por tipo")
+    Friend WithEvents mnuCostos As New MenuItem("&Costos")
+    Friend WithEvents mnuRecetario As New MenuItem("Analizar recetas")
+    Friend WithEvents mnuAuditar As New MenuItem("Auditoría de costos")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
@@ -29,7 +32,8 @@ Public Class frmAud_Menu
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
         mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
         mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuSalir})
+        mnuCostos.MenuItems.AddRange(New MenuItem() {mnuRecetario, mnuAuditar})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -58,6 +62,8 @@ Public Class frmAud_Menu
 
     Private Sub mnuFecPlu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecPlu.Click
         Abrir(New frmAud_FecPlu)
+    End Sub
+
     ''' <summary>Inventarios y compras anuales: el reporte (modRep) elige el contenido de la forma.</summary>
     Private Sub AbrirAnual(ByVal frmForma As Form, ByVal intRep As Integer)
         modRep = intRep
@@ -121,6 +127,16 @@ Public Class frmAud_Menu
 
     Private Sub mnuComTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComTip.Click
         AbrirAnual(New frmAud_ConsultarAnualIns, 32)
+    End Sub
+
+    Private Sub mnuRecetario_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRecetario.Click
+        modRepRec = 28
+        modStaRep = 0
+        Abrir(New frmAud_Recetario)
+    End Sub
+
+    Private Sub mnuAuditar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAuditar.Click
+        Abrir(New frmAud_Auditar)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click
