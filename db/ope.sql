@@ -8,17 +8,29 @@ CREATE TABLE IF NOT EXISTS OpeSeguridad (
   OpeSeg_Actividad VARCHAR(200) NOT NULL
 );
 
--- Basics (key 4xxxxx), read by ordinal: 1 name, 2 unit, 5 image file, 9 yield factor Fr.
+-- Supplies (aTip = position in vwTipos, aSel = '0'/'1' flags by selection number, aGpo = OpeGpo key).
+CREATE TABLE IF NOT EXISTS OpeIns (
+  OpeIns_Cve VARCHAR(15) NOT NULL PRIMARY KEY,
+  OpeIns_Des VARCHAR(60) NOT NULL DEFAULT '',
+  OpeIns_Uco VARCHAR(10) NOT NULL DEFAULT '',
+  OpeIns_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeIns_Tip INT NOT NULL DEFAULT 0,
+  OpeIns_Sel VARCHAR(100) NOT NULL DEFAULT '',
+  OpeIns_Gpo CHAR(3) NOT NULL DEFAULT ''
+);
+
+-- Basics (key 4xxxxx), read by ordinal: 1 name, 2 unit, 5 image file, 9 yield factor Fr; OpeBas_Pco is the
+-- stored unit cost.
 CREATE TABLE IF NOT EXISTS OpeBas (
   OpeBas_Cve CHAR(6) NOT NULL PRIMARY KEY,
   OpeBas_Des VARCHAR(60) NOT NULL DEFAULT '',
   OpeBas_Uni VARCHAR(10) NOT NULL DEFAULT '',
   OpeBas_Gpo CHAR(3) NOT NULL DEFAULT '',
-  OpeBas_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeBas_Sel VARCHAR(100) NOT NULL DEFAULT '',
   OpeBas_Img VARCHAR(100) NOT NULL DEFAULT '',
-  OpeBas_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeBas_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
   OpeBas_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeBas_Tip INT NOT NULL DEFAULT 0,
   OpeBas_Fr DECIMAL(18,4) NOT NULL DEFAULT 1
 );
 
@@ -29,17 +41,6 @@ CREATE TABLE IF NOT EXISTS OpeCdx (
   OpeCdx_Vol DECIMAL(18,4) NOT NULL DEFAULT 0,
   OpeCdx_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
   PRIMARY KEY (OpeCdx_Cve, OpeCdx_Ins)
-);
-
--- Supplies (aTip = position in vwTipos, aSel = '0'/'1' flags by selection number, aGpo = OpeGpo key).
-CREATE TABLE IF NOT EXISTS OpeIns (
-  OpeIns_Cve VARCHAR(15) NOT NULL PRIMARY KEY,
-  OpeIns_Des VARCHAR(60) NOT NULL DEFAULT '',
-  OpeIns_Uco VARCHAR(10) NOT NULL DEFAULT '',
-  OpeIns_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeIns_Tip INT NOT NULL DEFAULT 0,
-  OpeIns_Sel VARCHAR(100) NOT NULL DEFAULT '',
-  OpeIns_Gpo CHAR(3) NOT NULL DEFAULT ''
 );
 
 -- Composition lines with the supply's or basic's name, unit and unit cost (a basic's stored OpeBas_Pco).
@@ -56,16 +57,15 @@ CREATE TABLE IF NOT EXISTS OpeRec (
   OpeRec_Des VARCHAR(60) NOT NULL DEFAULT '',
   OpeRec_Uni VARCHAR(10) NOT NULL DEFAULT '',
   OpeRec_Gpo CHAR(3) NOT NULL DEFAULT '',
-  OpeRec_Sel VARCHAR(30) NOT NULL DEFAULT '',
+  OpeRec_Sel VARCHAR(100) NOT NULL DEFAULT '',
   OpeRec_Img VARCHAR(100) NOT NULL DEFAULT '',
-  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pde DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pco DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
   OpeRec_Tip INT NOT NULL DEFAULT 0,
+  OpeRec_Pmi DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  OpeRec_Fr DECIMAL(18,4) NOT NULL DEFAULT 1,
+  OpeRec_Obs VARCHAR(100) NOT NULL DEFAULT '',
   OpeRec_Ven DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0,
-  OpeRec_Pc2 DECIMAL(18,4) NOT NULL DEFAULT 0
+  OpeRec_Pc1 DECIMAL(18,4) NOT NULL DEFAULT 0
 );
 
 -- Catalogues of groups, selections, warehouses, clients and suppliers (the lookup dialogs list the
@@ -319,8 +319,7 @@ CREATE OR REPLACE PROCEDURE sp_CompraMesTip(IN pTip VARCHAR(1), IN pCve VARCHAR(
   SELECT m.aCan, m.aExt FROM vwMov m JOIN OpeIns i ON i.OpeIns_Cve = m.aIns
   WHERE m.aTip = pTip AND i.OpeIns_Tip BETWEEN pCve AND pCve2 AND m.aMes = pMes;
 
--- Recipe costs (frmAud_Recetario, frmAud_Auditar): stock lines of the production groups (OpeGpo_Ins is the
--- supply a group produces), PLUs sold, and the views.
+-- Recipe costs (frmAud_Recetario, frmAud_Auditar).
 CREATE TABLE IF NOT EXISTS OpeStk (
   OpeStk_Gpo CHAR(3) NOT NULL,
   OpeStk_Ins CHAR(6) NOT NULL,
