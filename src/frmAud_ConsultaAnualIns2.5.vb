@@ -196,7 +196,12 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 Inicializar_filtros()
                 bolLoad = False
                 Exhibe_grid()
-                Cargar_EntradasAnual()
+                ' Recomputes as Calcular does: counts for 61, receipts (as 37) for 45.
+                Select Case modRep
+                    Case 61 : Cargar_InventarioFisicoAnual()
+                    Case 45 : modRep = 37 : Cargar_EntradasAnual() : modRep = 45
+                    Case Else : Cargar_EntradasAnual()
+                End Select
 
                 Procesa_grid()
                 Cursor.Current = System.Windows.Forms.Cursors.Default

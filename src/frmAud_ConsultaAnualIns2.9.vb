@@ -14,13 +14,11 @@ Partial Public Class frmAud_ConsultaAnualIns2
         strFilIns = "(aIns = " & PreparaStr(strClave) & ")"
         strFilAlo = "(aAlo = " & PreparaStr(txtAlo.Text) & ")"
         strFilAld = "(aAld = " & PreparaStr(txtAld.Text) & ")"
+        strFilNum = "(aNum = " & PreparaStr(txtNum.Text) & ")"
         strFilMes = "(aMes = " & PreparaStr("1") & ")"
-        ' Each month filter joins item, origin warehouse, movement kind and month with AND. Only
-        ' the month part changes from one block to the next.
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
-        If Len(txtAld.Text) > 0 Then
-            strFiltro = strFiltro & " AND " & strFilAld
-        End If
+        ' Each month filter is built by Define_strFiltro, as for the quantities (with the number and
+        ' destination warehouse when given). Only the month part changes from one block to the next.
+        Define_strFiltro()
         Try
             ' Compute sums aExt over the rows that match the filter. When no row matches, the
             ' result is DBNull, which Calcular_decTotal later turns into 0. If the filter cannot
@@ -31,7 +29,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("2") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Feb") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -39,7 +37,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("3") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Mar") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -47,7 +45,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("4") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Abr") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -55,7 +53,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("5") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("May") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -63,7 +61,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("6") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Jun") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -71,7 +69,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("7") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Jul") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -79,7 +77,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("8") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Ago") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -87,7 +85,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("9") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Sep") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -95,15 +93,15 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("10") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Oct") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
-            dr4.Item("Sep") = 0
+            dr4.Item("Oct") = 0
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("11") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Nov") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception
@@ -111,7 +109,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End Try
 
         strFilMes = "(aMes = " & PreparaStr("12") & ")"
-        strFiltro = strFilIns & " AND " & strFilAlo & " AND " & strFilTip & " AND " & strFilMes
+        Define_strFiltro()
         Try
             dr4.Item("Dic") = datMov.Compute("SUM(aExt)", strFiltro)
         Catch exc0 As Exception

@@ -85,6 +85,8 @@ Public Class frmAud_ConsultaGrupos
 
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        Me.grdGpo.DataSource = Nothing
         Me.grdGpo.DataSource = davGpo
         If (davGpo.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdGpo.Select(0)

@@ -83,6 +83,8 @@ Public Class frmAud_ConsultaSelecciones
 
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        Me.grdSel.DataSource = Nothing
         Me.grdSel.DataSource = davSel
         If (davSel.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdSel.Select(0)

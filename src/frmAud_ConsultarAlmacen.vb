@@ -85,6 +85,8 @@ Public Class frmAud_ConsultarAlmacen
 
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        Me.grdAlm.DataSource = Nothing
         Me.grdAlm.DataSource = davAlm
         If (davAlm.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdAlm.Select(0)

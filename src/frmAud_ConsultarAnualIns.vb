@@ -523,12 +523,12 @@ Public Class frmAud_ConsultarAnualIns
                 strFiltro = "(aCve = " & PreparaStr(davCdx.Item(grdCdx.CurrentRowIndex).Item("aCve").ToString.Trim) & ")"
                 davCdx2.RowFilter = strFiltro
                 Try
+                    Dim intRep As Integer = modRep
                     modRep = 85
                     modDataView = davCdx2
                     frmImp.ShowDialog()
-                    ' After the chart, modRep is set to 79 whatever report the form was opened
-                    ' with.
-                    modRep = 79
+                    ' After the chart, modRep goes back to the report the form was opened with.
+                    modRep = intRep
                     strTipo = "R"
                     strActividad = "Reporte: Gráfica de Barras de Compras Anual. " & modTit
                     Registra_seguridad()
@@ -1387,6 +1387,8 @@ Public Class frmAud_ConsultarAnualIns
         Ejecuta_Filtro()
         ' The data source is reassigned after each refilter, and the first visible row is selected
         ' when any remain (counted on the view: Mono's grid reports row 0, not -1, when empty).
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        grdCdx.DataSource = Nothing
         grdCdx.DataSource = davCdx
         If davCdx.Count > 0 Then
             ' Asigna campos

@@ -71,6 +71,8 @@ Public Class frmAud_ConsultarClientes
 
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        Me.grdCli.DataSource = Nothing
         Me.grdCli.DataSource = davCli
         If (davCli.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdCli.Select(0)

@@ -71,6 +71,8 @@ Public Class frmAud_ConsultarProveedores
 
     Private Sub Procesa_grid()
         Call Ejecuta_Proceso()
+        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
+        Me.grdPrv.DataSource = Nothing
         Me.grdPrv.DataSource = davPrv
         If (davPrv.Count > 0) Then 'Proteje grid cuando esta vacío
             Me.grdPrv.Select(0)

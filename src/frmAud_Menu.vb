@@ -46,6 +46,8 @@ Public Class frmAud_Menu
         modTip = 5          ' cmbTip en "Todos"
         modDias = "30"      ' días de la compra sugerida
         modVecCom = Leer_VecCom()
+        modFechas = ""      ' la ventana de reportes los lee en el 45 (RangoFechas, Categoria)
+        modTit = ""
         Abrir(frmForma)
     End Sub
 
