@@ -7,6 +7,10 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuFecSup As New MenuItem("Ventas por supercategoría")
+    Friend WithEvents mnuFecCat As New MenuItem("Ventas por categoría")
+    Friend WithEvents mnuFecSub As New MenuItem("Ventas por subcategoría")
+    Friend WithEvents mnuFecPlu As New MenuItem("Ventas por plu (alto movimiento)")
     Friend WithEvents mnuInvCom As New MenuItem("&Inventarios y compras")
     Friend WithEvents mnuInvFisAnu As New MenuItem("Inventario físico anual")
     Friend WithEvents mnuEntAnu As New MenuItem("Entradas anuales")
@@ -23,6 +27,7 @@ Public Class frmAud_Menu
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
+        mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
         mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
         mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuSalir})
         Me.Menu = mnuPrincipal
@@ -39,6 +44,20 @@ Public Class frmAud_Menu
         Abrir(New frmAud_VtaTotDia)
     End Sub
 
+    Private Sub mnuFecSup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSup.Click
+        Abrir(New frmAud_FecSup)
+    End Sub
+
+    Private Sub mnuFecCat_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecCat.Click
+        Abrir(New frmAud_FecCat)
+    End Sub
+
+    Private Sub mnuFecSub_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSub.Click
+        Abrir(New frmAud_FecSub)
+    End Sub
+
+    Private Sub mnuFecPlu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecPlu.Click
+        Abrir(New frmAud_FecPlu)
     ''' <summary>Inventarios y compras anuales: el reporte (modRep) elige el contenido de la forma.</summary>
     Private Sub AbrirAnual(ByVal frmForma As Form, ByVal intRep As Integer)
         modRep = intRep
