@@ -58,6 +58,8 @@ Public Class frmAud_Menu
 
     Private Sub mnuFecPlu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecPlu.Click
         Abrir(New frmAud_FecPlu)
+    End Sub
+
     ''' <summary>Inventarios y compras anuales: el reporte (modRep) elige el contenido de la forma.</summary>
     Private Sub AbrirAnual(ByVal frmForma As Form, ByVal intRep As Integer)
         modRep = intRep
