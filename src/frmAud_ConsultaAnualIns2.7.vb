@@ -313,12 +313,10 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
-        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
-        grdCdx.DataSource = Nothing
         grdCdx.DataSource = davCdx
-        ' An empty filtered view selects nothing (Mono's grid reports row 0, not -1, when empty).
-        ' Otherwise the first row is selected and its fields are published.
-        If davCdx.Count > 0 Then
+        ' A CurrentRowIndex of -1 means the filtered view is empty. Otherwise the first row is
+        ' selected and its fields are published.
+        If grdCdx.CurrentRowIndex <> -1 Then
             grdCdx.CurrentRowIndex = 0
             grdCdx.Select(0)
             Asigna_campos()

@@ -1386,11 +1386,9 @@ Public Class frmAud_ConsultarAnualIns
         ' Procesa filtro
         Ejecuta_Filtro()
         ' The data source is reassigned after each refilter, and the first visible row is selected
-        ' when any remain (counted on the view: Mono's grid reports row 0, not -1, when empty).
-        ' Unbound first: under Mono a grid given the same view again while it is empty stops following it.
-        grdCdx.DataSource = Nothing
+        ' when any remain.
         grdCdx.DataSource = davCdx
-        If davCdx.Count > 0 Then
+        If grdCdx.CurrentRowIndex <> -1 Then
             ' Asigna campos
             grdCdx.Select(0)
         End If
