@@ -686,9 +686,9 @@ Partial Public Class frmAud_ConsultaAnualIns2
         cmbTip.SelectedIndex = modTip
         Select Case modRep
             Case 37 'proveedores
-                cmbMov.SelectedIndex = 8
-            Case 40 'clientes
                 cmbMov.SelectedIndex = 6
+            Case 40 'clientes
+                cmbMov.SelectedIndex = 8
             ' Index 3 is the transfer movement in either list ("Traspasos-E" or "Traspasos-S").
             ' The combo is left disabled so the movement stays fixed for this report.
             Case 44

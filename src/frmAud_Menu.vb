@@ -7,7 +7,25 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
-    Friend WithEvents mnuCostoVenta As New MenuItem("&Costo de ventas")
+    Friend WithEvents mnuFecSup As New MenuItem("Ventas por supercategoría")
+    Friend WithEvents mnuFecCat As New MenuItem("Ventas por categoría")
+    Friend WithEvents mnuFecSub As New MenuItem("Ventas por subcategoría")
+    Friend WithEvents mnuFecPlu As New MenuItem("Ventas por plu (alto movimiento)")
+    Friend WithEvents mnuInvCom As New MenuItem("&Inventarios y compras")
+    Friend WithEvents mnuInvFisAnu As New MenuItem("Inventario físico anual")
+    Friend WithEvents mnuEntAnu As New MenuItem("Entradas anuales")
+    Friend WithEvents mnuSalAnu As New MenuItem("Salidas anuales")
+    Friend WithEvents mnuTraAnu As New MenuItem("Traspasos anuales")
+    Friend WithEvents mnuMovAnu As New MenuItem("Movimiento anual de almacenes")
+    Friend WithEvents mnuComSug As New MenuItem("Compra sugerida")
+    Friend WithEvents mnuComIns As New MenuItem("Compra anual por insumo")
+    Friend WithEvents mnuComPrv As New MenuItem("Compra anual por proveedor")
+    Friend WithEvents mnuComGpo As New MenuItem("Compra anual por grupo")
+    Friend WithEvents mnuComTip As New MenuItem("Compra anual por tipo")
+    Friend WithEvents mnuCostos As New MenuItem("&Costos")
+    Friend WithEvents mnuRecetario As New MenuItem("Analizar recetas")
+    Friend WithEvents mnuAuditar As New MenuItem("Auditoría de costos")
+    Friend WithEvents mnuCostoVenta As New MenuItem("Cos&to de ventas")
     Friend WithEvents mnuConsultarCostoVenta As New MenuItem("Costo de venta por mes")
     Friend WithEvents mnuAsignarCtoVta As New MenuItem("Grupos y almacenes del costo de venta")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
@@ -15,8 +33,11 @@ Public Class frmAud_Menu
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
+        mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
+        mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
+        mnuCostos.MenuItems.AddRange(New MenuItem() {mnuRecetario, mnuAuditar})
         mnuCostoVenta.MenuItems.AddRange(New MenuItem() {mnuConsultarCostoVenta, mnuAsignarCtoVta})
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuCostoVenta, mnuSalir})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuCostoVenta, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -29,6 +50,99 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    Private Sub mnuFecSup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSup.Click
+        Abrir(New frmAud_FecSup)
+    End Sub
+
+    Private Sub mnuFecCat_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecCat.Click
+        Abrir(New frmAud_FecCat)
+    End Sub
+
+    Private Sub mnuFecSub_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecSub.Click
+        Abrir(New frmAud_FecSub)
+    End Sub
+
+    Private Sub mnuFecPlu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFecPlu.Click
+        Abrir(New frmAud_FecPlu)
+    End Sub
+
+    ''' <summary>Inventarios y compras anuales: el reporte (modRep) elige el contenido de la forma.</summary>
+    Private Sub AbrirAnual(ByVal frmForma As Form, ByVal intRep As Integer)
+        modRep = intRep
+        modStaRep = 0
+        modTip = 5          ' cmbTip en "Todos"
+        modDias = "30"      ' días de la compra sugerida
+        modVecCom = Leer_VecCom()
+        modFechas = ""      ' la ventana de reportes los lee en el 45 (RangoFechas, Categoria)
+        modTit = ""
+        Abrir(frmForma)
+    End Sub
+
+    ''' <summary>
+    ''' Opciones de compras de OpePrm (posición 55: calcular al abrir; 63: reporte especial). La forma de
+    ''' inventarios las vuelve a leer; la de compras sólo las consulta.
+    ''' </summary>
+    Private Function Leer_VecCom() As String
+        Using cnn As New SqlClient.SqlConnection(modstrcnnBDOpe)
+            cnn.Open()
+            Dim cmd As New SqlClient.SqlCommand("SELECT OpePrm_VecCom FROM OpePrm WHERE OpePrm_Cve = @Cve", cnn)
+            cmd.Parameters.AddWithValue("@Cve", "0001")
+            Dim objVec As Object = cmd.ExecuteScalar()
+            If objVec Is Nothing OrElse IsDBNull(objVec) Then Return StrDup(100, "0")
+            Return CStr(objVec)
+        End Using
+    End Function
+
+    Private Sub mnuInvFisAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuInvFisAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 61)
+    End Sub
+
+    Private Sub mnuEntAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEntAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 37)
+    End Sub
+
+    Private Sub mnuSalAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 40)
+    End Sub
+
+    Private Sub mnuTraAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTraAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 44)
+    End Sub
+
+    Private Sub mnuMovAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuMovAnu.Click
+        AbrirAnual(New frmAud_ConsultaAnualIns2, 45)
+    End Sub
+
+    Private Sub mnuComSug_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComSug.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 28)
+    End Sub
+
+    Private Sub mnuComIns_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComIns.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 79)
+    End Sub
+
+    Private Sub mnuComPrv_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComPrv.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 86)
+    End Sub
+
+    Private Sub mnuComGpo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComGpo.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 31)
+    End Sub
+
+    Private Sub mnuComTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuComTip.Click
+        AbrirAnual(New frmAud_ConsultarAnualIns, 32)
+    End Sub
+
+    Private Sub mnuRecetario_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRecetario.Click
+        modRepRec = 28
+        modStaRep = 0
+        Abrir(New frmAud_Recetario)
+    End Sub
+
+    Private Sub mnuAuditar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAuditar.Click
+        Abrir(New frmAud_Auditar)
     End Sub
 
     Private Sub mnuConsultarCostoVenta_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuConsultarCostoVenta.Click

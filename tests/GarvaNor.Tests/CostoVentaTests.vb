@@ -6,21 +6,28 @@ Public Class CostoVentaTests
 
     Public Sub New()
         Iniciar()
-        Sql(modstrBDOpe, "DELETE FROM OpeGpo")
-        Sql(modstrBDOpe, "DELETE FROM OpeAlm")
-        Sql(modstrBDOpe, "DELETE FROM OpeIfiCif")
-        Sql(modstrBDOpe, "DELETE FROM OpeMov")
+        For Each strTabla In {"OpeGpo", "OpeAlm", "OpeIfi", "OpeCif", "OpeDoc", "OpeMov"}
+            Sql(modstrBDOpe, "DELETE FROM " & strTabla)
+        Next
+        Sql(modstrBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve IN ('A1','B1','L1')")
         Sql(modstrBDOpe, "DELETE FROM OpePrm WHERE OpePrm_Cve = '0001'")
         ' Groups 001 and 002 and warehouses 001 and 002 count; group 003 and warehouse 003 do not.
-        Sql(modstrBDOpe, "INSERT INTO OpeGpo VALUES ('001','Alimentos','1'),('002','Bebidas','1'),('003','Limpieza','0')")
+        Sql(modstrBDOpe, "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc, OpeGpo_Scv) VALUES ('001','Alimentos','1'),('002','Bebidas','1'),('003','Limpieza','0')")
         Sql(modstrBDOpe, "INSERT INTO OpeAlm VALUES ('001','Cocina','1'),('002','Bar','1'),('003','Oficina','0')")
-        ' Inventory at the start of the year (E00) and at the end of January, February and March.
-        Sql(modstrBDOpe, "INSERT INTO OpeIfiCif (OpeIfiCif_Alm, OpeIfiCif_Ins, OpeIfiCif_Gpo, OpeIfiCif_E00, OpeIfiCif_E01, OpeIfiCif_E02, OpeIfiCif_E03) VALUES " &
-            "('001','A1','001',1000,800,900,700),('002','B1','002',500,400,300,200),('001','L1','003',50,50,50,50),('003','A9','001',5000,5000,5000,5000)")
-        Sql(modstrBDOpe, "INSERT INTO OpeMov (OpeMov_Fec, OpeMov_Tip, OpeMov_Gpo, OpeMov_Ext, OpeMov_Exc) VALUES " &
-            "('2026-01-10','C','001',300,0),('2026-01-11','C','002',100,0),('2026-02-05','C','001',600,0),('2026-03-04','C','001',200,0),('2026-03-05','C','003',77,0)," &
-            "('2026-01-20','F','001',2000,500),('2026-02-06','F','002',1000,300),('2026-03-07','F','001',1000,400),('2026-03-08','F','003',999,99)")
-        Sql(modstrBDOpe, "INSERT INTO OpePrm (OpePrm_Cve, OpePrm_MesOpe, OpePrm_Tca, OpePrm_AlmCom, OpePrm_VecSup, OpePrm_Iva0) VALUES ('0001','3',0,'002','1',16)")
+        Sql(modstrBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Gpo) VALUES ('A1','Arroz','001'),('B1','Cerveza','002'),('L1','Jabón','003')")
+        ' Count at the opening and at the end of January, February and March, at a unit cost of 10:
+        ' A1 in 001 is worth 1,000 / 800 / 900 / 700, B1 in 002 500 / 400 / 300 / 200, A1 in 003 5,000.
+        Sql(modstrBDOpe, "INSERT INTO OpeIfi (OpeIfi_Cve, OpeIfi_E00, OpeIfi_E01, OpeIfi_E02, OpeIfi_E03) VALUES " &
+            "('001A1',100,80,90,70),('002B1',50,40,30,20),('001L1',5,5,5,5),('003A1',500,500,500,500)")
+        Sql(modstrBDOpe, "INSERT INTO OpeCif (OpeCif_Cve, OpeCif_E00, OpeCif_E01, OpeCif_E02, OpeCif_E03) VALUES " &
+            "('001A1',10,10,10,10),('002B1',10,10,10,10),('001L1',10,10,10,10),('003A1',10,10,10,10)")
+        ' Purchases (C) and invoices (F) with their amount and, for invoices, their cost.
+        Sql(modstrBDOpe, "INSERT INTO OpeDoc (OpeDoc_Tip, OpeDoc_Fac, OpeDoc_Fec) VALUES ('C','C1','2026-01-10'),('C','C2','2026-02-05'),('C','C3','2026-03-04')," &
+            "('F','F1','2026-01-20'),('F','F2','2026-02-06'),('F','F3','2026-03-07')")
+        Sql(modstrBDOpe, "INSERT INTO OpeMov (OpeMov_Tip, OpeMov_Fac, OpeMov_Ins, OpeMov_Ext, OpeMov_Exc) VALUES " &
+            "('C','C1','A1',300,0),('C','C1','B1',100,0),('C','C2','A1',600,0),('C','C3','A1',200,0),('C','C3','L1',77,0)," &
+            "('F','F1','A1',2000,500),('F','F2','B1',1000,300),('F','F3','A1',1000,400),('F','F3','L1',999,99)")
+        Sql(modstrBDOpe, "INSERT INTO OpePrm (OpePrm_Cve, OpePrm_MesOpe, OpePrm_Tca, OpePrm_AlmCom, OpePrm_VecSup, OpePrm_Iva0) VALUES ('0001','3',0,'002','1',15)")
     End Sub
 
     Private Function Abrir() As frmAud_ConsultarCostoVenta
@@ -54,7 +61,7 @@ Public Class CostoVentaTests
             Assert.Equal("03", modMesOpe)
             Assert.Equal(1D, modTca)
             Assert.Equal("002", modAlmCom)
-            Assert.Equal(16D, mIva0)
+            Assert.Equal(15D, mIva0)
             ' Only groups 001/002 in warehouses 001/002; the annual column runs January to March
             Dim esperado As New Dictionary(Of String, Decimal()) From {
                 {"01", {1500D, 1200D, 1200D, 1500D}}, {"02", {400D, 600D, 200D, 1200D}}, {"03", {1200D, 1200D, 900D, 900D}},
@@ -176,7 +183,7 @@ Public Class CostoVentaTests
             End Using
             Assert.Equal("0", Sql(modstrBDOpe, "SELECT OpeGpo_Scv FROM OpeGpo WHERE OpeGpo_Clave = '002'").Rows(0)(0))
             Assert.Equal("1", Sql(modstrBDOpe, "SELECT OpeAlm_Scv FROM OpeAlm WHERE OpeAlm_Clave = '003'").Rows(0)(0))
-            ' Group 001 alone, now also in warehouse 003 (5,000 all year)
+            ' Group 001 alone, now also in warehouse 003 (A1 there is worth 5,000 all year)
             Boton(frm, 8)
             Dim r = Fila(frm, "06")
             Assert.Equal({6000D, 500D, 500D, 400D, 1400D}, {CDec(Fila(frm, "01")("Tot")), CDec(r("Ene")), CDec(r("Feb")), CDec(r("Mar")), CDec(r("Tot"))})
