@@ -38,3 +38,247 @@ CREATE OR REPLACE PROCEDURE sp_AnvVtaDiaSem(IN FechaIni VARCHAR(8), IN FechaFin 
   FROM AnvVtaTot
   WHERE AnvVtaTot_Fecha BETWEEN FechaIni AND FechaFin AND WEEKDAY(AnvVtaTot_Fecha) + 1 = DiaSem
   ORDER BY AnvVtaTot_Fecha;
+
+-- Accumulated sales of previous days (frmAud_ManAcuDiaAnt) and the tables the sales forms read.
+-- Per location (1-9): the AnvVtaTot columns plus the location.
+CREATE TABLE IF NOT EXISTS AnvVtaLoc (
+  AnvVtaLoc_Fecha DATE NOT NULL,
+  AnvVtaLoc_Loc CHAR(1) NOT NULL,
+  AnvVtaLoc_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_Iva DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_PlusDif INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_PlusTotal INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_AjustesImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_AjustesRegistros INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Cuentas INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Notas INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Personas INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_CancImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_CancUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_CancRegistros INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Propina DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_Abierto DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_Tarjetas DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_TarNum INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Efectivo DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_EfeNum INT NOT NULL DEFAULT 0,
+  AnvVtaLoc_Otros DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaLoc_ProNum INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (AnvVtaLoc_Fecha, AnvVtaLoc_Loc)
+);
+
+-- Per menu type (A, B, O): sales and units; PlusDif = different PLUs sold, PlusTotal = PLUs on the menu.
+CREATE TABLE IF NOT EXISTS AnvTipTot (
+  AnvTipTot_Fecha DATE NOT NULL,
+  AnvTipTot_Tipo CHAR(1) NOT NULL,
+  AnvTipTot_Venta DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTipTot_Plus DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTipTot_PlusDif INT NOT NULL DEFAULT 0,
+  AnvTipTot_PlusTotal INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (AnvTipTot_Fecha, AnvTipTot_Tipo)
+);
+
+CREATE TABLE IF NOT EXISTS AnvTipLoc (
+  AnvTipLoc_Fecha DATE NOT NULL,
+  AnvTipLoc_Loc CHAR(1) NOT NULL,
+  AnvTipLoc_Tipo CHAR(1) NOT NULL,
+  AnvTipLoc_Venta DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTipLoc_Plus DECIMAL(18,4) NOT NULL DEFAULT 0,
+  PRIMARY KEY (AnvTipLoc_Fecha, AnvTipLoc_Loc, AnvTipLoc_Tipo)
+);
+
+-- One row per PLU and day (key PLU + yyyymmdd).
+CREATE TABLE IF NOT EXISTS AnvVtaPlu (
+  AnvVtaPlu_PluFecha VARCHAR(13) NOT NULL PRIMARY KEY,
+  AnvVtaPlu_Plu CHAR(5) NOT NULL,
+  AnvVtaPlu_Fecha DATE NOT NULL,
+  AnvVtaPlu_NombLar VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPlu_NombCor VARCHAR(8) NOT NULL DEFAULT '',
+  AnvVtaPlu_NomSup VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPlu_NomCat VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPlu_NomSub VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPlu_VtaImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPlu_Iva DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPlu_VtaUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPlu_CancImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPlu_CancUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPlu_CancRegs INT NOT NULL DEFAULT 0,
+  KEY (AnvVtaPlu_Fecha)
+);
+
+-- The same per location (key PLU + yyyymmdd + location).
+CREATE TABLE IF NOT EXISTS AnvVtaPluLoc (
+  AnvVtaPluLoc_PluFechaLoc VARCHAR(14) NOT NULL PRIMARY KEY,
+  AnvVtaPluLoc_Plu CHAR(5) NOT NULL,
+  AnvVtaPluLoc_Fecha DATE NOT NULL,
+  AnvVtaPluLoc_Loc CHAR(1) NOT NULL,
+  AnvVtaPluLoc_NombLar VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPluLoc_NombCor VARCHAR(8) NOT NULL DEFAULT '',
+  AnvVtaPluLoc_NomSup VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPluLoc_NomCat VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPluLoc_NomSub VARCHAR(24) NOT NULL DEFAULT '',
+  AnvVtaPluLoc_VtaImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPluLoc_Iva DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPluLoc_VtaUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPluLoc_CancImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPluLoc_CancUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaPluLoc_CancRegs INT NOT NULL DEFAULT 0,
+  KEY (AnvVtaPluLoc_Fecha)
+);
+
+-- Scratch lists of the PLUs sold in the day being accumulated: in all, per location, per waiter.
+CREATE TABLE IF NOT EXISTS AnvPlu (
+  AnvPlu_Plu CHAR(5) NOT NULL PRIMARY KEY,
+  AnvPlu_Tip CHAR(1) NOT NULL
+);
+
+CREATE TABLE IF NOT EXISTS AnvPluLoc (
+  AnvPluLoc_Plu CHAR(5) NOT NULL,
+  AnvPluLoc_Loc CHAR(1) NOT NULL,
+  PRIMARY KEY (AnvPluLoc_Plu, AnvPluLoc_Loc)
+);
+
+CREATE TABLE IF NOT EXISTS AnvPluMro (
+  AnvPluMro_Plu CHAR(5) NOT NULL,
+  AnvPluMro_Mro CHAR(4) NOT NULL,
+  PRIMARY KEY (AnvPluMro_Plu, AnvPluMro_Mro)
+);
+
+-- Waiters (read with SELECT *: 1 long name, 2 short name, 3 classification).
+CREATE TABLE IF NOT EXISTS AnvMro (
+  AnvMro_Num CHAR(4) NOT NULL PRIMARY KEY,
+  AnvMro_NomLar VARCHAR(24) NOT NULL DEFAULT '',
+  AnvMro_NomCor VARCHAR(12) NOT NULL DEFAULT '',
+  AnvMro_Clasif CHAR(1) NOT NULL DEFAULT '0'
+);
+
+-- Sales per waiter and day (key waiter + yyyymmdd).
+CREATE TABLE IF NOT EXISTS AnvVtaMro (
+  AnvVtaMro_MroFecha VARCHAR(12) NOT NULL PRIMARY KEY,
+  AnvVtaMro_Mro CHAR(4) NOT NULL,
+  AnvVtaMro_Fecha DATE NOT NULL,
+  AnvVtaMro_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_PlusDif INT NOT NULL DEFAULT 0,
+  AnvVtaMro_CancImporte DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_CancUnidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_CancRegistros INT NOT NULL DEFAULT 0,
+  AnvVtaMro_Tarjetas DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_TarNum INT NOT NULL DEFAULT 0,
+  AnvVtaMro_Propina DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMro_ProNum INT NOT NULL DEFAULT 0,
+  AnvVtaMro_Cuentas INT NOT NULL DEFAULT 0,
+  AnvVtaMro_Notas INT NOT NULL DEFAULT 0,
+  AnvVtaMro_Personas INT NOT NULL DEFAULT 0,
+  KEY (AnvVtaMro_Fecha)
+);
+
+-- Sales per hour and day (key HH + yyyymmdd), and per location (+ location).
+CREATE TABLE IF NOT EXISTS AnvVtaHor (
+  AnvVtaHor_HoraFecha VARCHAR(10) NOT NULL PRIMARY KEY,
+  AnvVtaHor_Hora CHAR(2) NOT NULL,
+  AnvVtaHor_Fecha DATE NOT NULL,
+  AnvVtaHor_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaHor_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaHor_Cuentas INT NOT NULL DEFAULT 0,
+  AnvVtaHor_Personas INT NOT NULL DEFAULT 0,
+  KEY (AnvVtaHor_Fecha)
+);
+
+CREATE TABLE IF NOT EXISTS AnvVtaHorLoc (
+  AnvVtaHorLoc_HoraFechaLoc VARCHAR(11) NOT NULL PRIMARY KEY,
+  AnvVtaHorLoc_Hora CHAR(2) NOT NULL,
+  AnvVtaHorLoc_Fecha DATE NOT NULL,
+  AnvVtaHorLoc_Loc CHAR(1) NOT NULL,
+  AnvVtaHorLoc_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaHorLoc_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaHorLoc_Cuentas INT NOT NULL DEFAULT 0,
+  AnvVtaHorLoc_Personas INT NOT NULL DEFAULT 0,
+  KEY (AnvVtaHorLoc_Fecha)
+);
+
+-- PLU sales per waiter (key waiter + PLU + yyyymmdd) and per hour (key HH + PLU + yyyymmdd).
+CREATE TABLE IF NOT EXISTS AnvVtaMroPlu (
+  AnvVtaMroPlu_Clave VARCHAR(17) NOT NULL PRIMARY KEY,
+  AnvVtaMroPlu_Mro CHAR(4) NOT NULL,
+  AnvVtaMroPlu_Plu CHAR(5) NOT NULL,
+  AnvVtaMroPlu_Fecha DATE NOT NULL,
+  AnvVtaMroPlu_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaMroPlu_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  KEY (AnvVtaMroPlu_Fecha)
+);
+
+CREATE TABLE IF NOT EXISTS AnvVtaHorPlu (
+  AnvVtaHorPlu_Clave VARCHAR(15) NOT NULL PRIMARY KEY,
+  AnvVtaHorPlu_Hora CHAR(2) NOT NULL,
+  AnvVtaHorPlu_Plu CHAR(5) NOT NULL,
+  AnvVtaHorPlu_Fecha DATE NOT NULL,
+  AnvVtaHorPlu_Unidades DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaHorPlu_Importe DECIMAL(18,4) NOT NULL DEFAULT 0,
+  KEY (AnvVtaHorPlu_Fecha)
+);
+
+-- Yearly table: one row per indicator, day and month (key rep + dd + mm); INSERT without column list and
+-- SELECT * read by ordinal, so the order is: key, rep, day, month, date, months 1-12.
+CREATE TABLE IF NOT EXISTS AnvVtaAnu (
+  AnvVtaAnu_RepDiaMes CHAR(6) NOT NULL PRIMARY KEY,
+  AnvVtaAnu_Rep CHAR(2) NOT NULL,
+  AnvVtaAnu_Dia CHAR(2) NOT NULL,
+  AnvVtaAnu_Mes CHAR(2) NOT NULL,
+  AnvVtaAnu_Fecha DATE,
+  AnvVtaAnu_01 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_02 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_03 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_04 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_05 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_06 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_07 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_08 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_09 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_10 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_11 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvVtaAnu_12 DECIMAL(18,4) NOT NULL DEFAULT 0
+);
+
+-- Yearly indicators, all locations (AnvTit, one row per indicator) and per location (AnvTitConc, key rep + location).
+CREATE TABLE IF NOT EXISTS AnvTit (
+  AnvTit_Rep CHAR(2) NOT NULL PRIMARY KEY,
+  AnvTit_Nom VARCHAR(40) NOT NULL DEFAULT '',
+  AnvTit_NomL VARCHAR(80) NOT NULL DEFAULT '',
+  AnvTit_01 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_02 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_03 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_04 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_05 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_06 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_07 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_08 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_09 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_10 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_11 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_12 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTit_Ord INT NOT NULL DEFAULT 0,
+  AnvTit_Sel CHAR(1) NOT NULL DEFAULT '1',
+  AnvTit_SinDec INT NOT NULL DEFAULT 0
+);
+
+CREATE TABLE IF NOT EXISTS AnvTitConc (
+  AnvTitConc_RepLoc CHAR(3) NOT NULL PRIMARY KEY,
+  AnvTitConc_Rep CHAR(2) NOT NULL,
+  AnvTitConc_Loc CHAR(1) NOT NULL,
+  AnvTitConc_Ord INT NOT NULL DEFAULT 0,
+  AnvTitConc_Sel CHAR(1) NOT NULL DEFAULT '1',
+  AnvTitConc_01 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_02 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_03 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_04 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_05 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_06 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_07 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_08 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_09 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_10 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_11 DECIMAL(18,4) NOT NULL DEFAULT 0,
+  AnvTitConc_12 DECIMAL(18,4) NOT NULL DEFAULT 0
+);

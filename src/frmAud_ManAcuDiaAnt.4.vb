@@ -329,7 +329,6 @@ Partial Public Class frmAud_ManAcuDiaAnt
                                                         Asignar_nombreCompleto()
                                                         Alta_plu()
                                                         Alta_pluLoc()
-                                                        Alta_pluMro()
                                                         strPluFecha = strNumPlu & strAaaammdd
                                                         strPluFechaLoc = strNumPlu & strAaaammdd & intLoc.ToString
                                                         Grabar_VentaPlu()
@@ -351,6 +350,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
                                                         strNomLar = ""
                                                         strClasif = "0"
                                                         strMroFecha = strNumMro & strAaaammdd
+                                                        Alta_pluMro()
                                                         Alta_Mro()
                                                         Grabar_VentaMro()
 

@@ -7,12 +7,15 @@ Public Class frmAud_Menu
     Friend WithEvents mnuPrincipal As New MainMenu
     Friend WithEvents mnuVentas As New MenuItem("&Ventas")
     Friend WithEvents mnuVtaTotDia As New MenuItem("Ventas totales por día")
+    Friend WithEvents mnuProcesos As New MenuItem("&Procesos")
+    Friend WithEvents mnuManAcuDiaAnt As New MenuItem("Acumulado de días anteriores")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuSalir})
+        mnuProcesos.MenuItems.Add(mnuManAcuDiaAnt)
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuProcesos, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -25,6 +28,10 @@ Public Class frmAud_Menu
 
     Private Sub mnuVtaTotDia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVtaTotDia.Click
         Abrir(New frmAud_VtaTotDia)
+    End Sub
+
+    Private Sub mnuManAcuDiaAnt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuManAcuDiaAnt.Click
+        Abrir(New frmAud_ManAcuDiaAnt)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click
