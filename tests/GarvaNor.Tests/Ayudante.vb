@@ -72,7 +72,9 @@ Public Module Ayudante
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                      If Not frm.Modal Then Continue For
-                                     Dim v As New Ventana With {.Titulo = frm.Text, .Texto = String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text))}
+                                     ' A message box draws its text (Mono's MessageBoxForm keeps it in msgbox_text); it goes first.
+                                     Dim strMensaje = TryCast(frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(frm), String)
+                                     Dim v As New Ventana With {.Titulo = frm.Text, .Texto = If(strMensaje Is Nothing, "", strMensaje & " ") & String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text))}
                                      Dim visor = TryCast(If(frm.GetType().GetField("_CrystalReportViewer1", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(frm), Nothing), CrystalDecisions.Windows.Forms.CrystalReportViewer)
                                      If visor IsNot Nothing Then v.Reporte = TryCast(visor.ReportSource, ReportDocument)
                                      lista.Add(v)
