@@ -448,6 +448,7 @@ Public Class frmAud_ConsultarAnualIns
                         modRep = 28
                         modDataView = davCdx
                         frmImp.ShowDialog()
+                        modDias = cmbDias.SelectedItem.ToString
 
                     Case 79 ' Compras por insumo
                         strMsg = "Compra Anual por Insumo"
@@ -522,12 +523,12 @@ Public Class frmAud_ConsultarAnualIns
                 strFiltro = "(aCve = " & PreparaStr(davCdx.Item(grdCdx.CurrentRowIndex).Item("aCve").ToString.Trim) & ")"
                 davCdx2.RowFilter = strFiltro
                 Try
+                    Dim intRep As Integer = modRep
                     modRep = 85
                     modDataView = davCdx2
                     frmImp.ShowDialog()
-                    ' After the chart, modRep is set to 79 whatever report the form was opened
-                    ' with.
-                    modRep = 79
+                    ' After the chart, modRep goes back to the report the form was opened with.
+                    modRep = intRep
                     strTipo = "R"
                     strActividad = "Reporte: Gráfica de Barras de Compras Anual. " & modTit
                     Registra_seguridad()
@@ -755,7 +756,7 @@ Public Class frmAud_ConsultarAnualIns
                             Case 11
                                 strMes = "Diciembre"
                         End Select
-                        modFiltros = "Compras a " & strMes & " del " & modAno
+                        modFiltro = "Compras a " & strMes & " del " & modAno
                         strFilSta = "(aSta = " & PreparaStr("1") & ")"
                         davCdxSie.RowFilter = strFilSta
                         modDataView = davCdxSie
