@@ -200,6 +200,11 @@ Public Class ManAcuDiaAntTests
             Assert.Equal("2", frmVta.lblDias.Text)
             Assert.Equal("390.00", frmVta.lblVtaNeta.Text)
         End Using
+        Using frmCat As New frmAud_FecCat
+            frmCat.Show()
+            Assert.Equal({"11", "21"}, CType(Campo(frmCat, "davVenta"), DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("aPlu"))).ToArray())
+            Assert.Equal("390.00", frmCat.lblVtaNeta.Text)
+        End Using
     End Sub
 
     <Fact>
@@ -213,6 +218,21 @@ Public Class ManAcuDiaAntTests
         Assert.Equal(100D, CDec(Valor("SELECT SUM(AnvVtaTot_Importe) FROM AnvVtaTot")))
         Assert.Equal(100D, CDec(Valor("SELECT SUM(AnvVtaPlu_VtaImporte) FROM AnvVtaPlu")))
         Assert.Equal(1, CInt(Valor("SELECT SUM(AnvVtaMro_Cuentas) FROM AnvVtaMro")))
+    End Sub
+
+    <Fact>
+    Public Sub Con_el_mesero_alterno_los_plus_del_mesero_van_a_ese_mesero()
+        ' Tenth flag of modVecPrm: item sales go to the waiter in column 95 (here 0009, the ticket's is 0007).
+        modVecPrm = "0000000001"
+        Directory.CreateDirectory(strRaiz & "/BDrive/ZBack1")
+        File.WriteAllBytes(strRaiz & "/BDrive/ZBack1/BK03032026.zip", Respaldo_diario({"ORDER1",
+            Cuenta("20", "00100.00", "00016.00", "01", "0007", "JUAN", "1", "1"),
+            Articulo("20", "1", "11201", "TACOS", "00100.00", "0007", "1", 95, "0009")}))
+        Using frm = Abrir(#3/3/2026#, #3/3/2026#)
+            Assert.Empty(ConVentanas(Sub() Boton(frm, 2)))
+        End Using
+        Assert.Equal("100.0000|1", Valor("SELECT CONCAT(AnvVtaMro_Importe, '|', AnvVtaMro_PlusDif) FROM AnvVtaMro WHERE AnvVtaMro_MroFecha = '000920260303'"))
+        Assert.Equal("0009", Valor("SELECT AnvPluMro_Mro FROM AnvPluMro"))
     End Sub
 
     <Fact>
