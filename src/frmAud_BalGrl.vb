@@ -285,6 +285,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Activo()
         Try
+            grdAct.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasAct.Clear()
             cnnBDCntAct.ConnectionString = modstrcnnBDCnt
             cnnBDCntAct.Open()
@@ -321,6 +322,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Pasivo()
         Try
+            grdPas.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasPas.Clear()
             cnnBDCntPas.ConnectionString = modstrcnnBDCnt
             cnnBDCntPas.Open()
@@ -357,6 +359,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Capital()
         Try
+            grdCap.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasCap.Clear()
             cnnBDCntCap.ConnectionString = modstrcnnBDCnt
             cnnBDCntCap.Open()

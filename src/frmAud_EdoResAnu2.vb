@@ -156,6 +156,7 @@ Public Class frmAud_EdoResAnu2
         strClaveParametros = "0001"
         Leer_Parametros()
         Leer_Parametros2()
+        Dim hGrdCdx5 As IntPtr = grdCdx5.Handle     'Mono: una rejilla oculta sin ventana no acepta CurrentRowIndex
         Cursor.Current = Cursors.WaitCursor
         Exhibe_Grid()
         Cursor.Current = Cursors.Default
@@ -182,9 +183,7 @@ Public Class frmAud_EdoResAnu2
                 ' the grid is reloaded and recalculated before printing.
                 If tbaPrincipal.Buttons(8).Enabled Then
                     Exhibe_Grid()
-                    Dim Thread As System.Threading.Thread
-                    Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-                    Thread.Start()
+                    Crear_EdoRes()
                 End If
                 Try
                     modRep = 20
@@ -299,9 +298,7 @@ Public Class frmAud_EdoResAnu2
             Case 8
                 Cursor.Current = Cursors.WaitCursor
                 Exhibe_Grid()
-                Dim Thread As System.Threading.Thread
-                Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-                Thread.Start()
+                Crear_EdoRes()
         End Select
     End Sub
 
@@ -315,7 +312,7 @@ Public Class frmAud_EdoResAnu2
 
     ''' <summary>
     ''' Checking converts the current figures. Unchecking reloads the grid and recalculates from the
-    ''' journal on a separate thread.
+    ''' journal.
     ''' </summary>
     Private Sub chkDll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDll.CheckedChanged
         Cursor.Current = Cursors.WaitCursor
@@ -325,9 +322,7 @@ Public Class frmAud_EdoResAnu2
             Exhibe_Grid()
             intMax = (cmbMes.SelectedIndex + 2) * davCdx.Count
             Parametros_ProgressBar()
-            Dim Thread As System.Threading.Thread
-            Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-            Thread.Start()
+            Crear_EdoRes()
         End If
     End Sub
 
@@ -347,6 +342,7 @@ Public Class frmAud_EdoResAnu2
     Private Sub Exhibe_Grid()
         '20071003
         Try
+            grdCdx.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasCdx.Clear()
             cnnBDCnt.ConnectionString = modstrcnnBDCnt
             cnnBDCnt.Open()

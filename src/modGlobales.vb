@@ -47,6 +47,10 @@ Public Module modGlobales
     Public modCiu, modCol, modDom, modRfc, modFolDg, modFolMa, modIva, modConVta, modCtaAju, modCtaContab, modCtaRes, modExhPol, modPolCheck As String
     Public modResIng, modResCto, modResGto, modResRes As String
 
+    ' Contabilidad (CntPrm: tasas de IVA y selección de carpetas de venta)
+    Public mIva0, mIva1, mIva2, mIva3 As Decimal
+    Public strSelCarp As String
+
     ' Auditoría de recetas
     Public modAli, modBeb, modBas, modInsEq, modInsMo, modInsMp, modInsTot, modRecMax, modRecMc, modRecMin, modRecPv, modRecVer, modTotRec, modTotPlus, modPlus As Integer
 
