@@ -167,6 +167,9 @@ Public Class frmAud_BalGrl
         Loop
 
         bLoad = False
+        strAnoAnt = modAno
+        strBDCntAnt = modstrBDCnt
+        strCnnBDCntAnt = modstrcnnBDCnt
         Leer_Parametros()               'Lee los parámetros de la CB
         strNomCta = "EXEC sp_NomSub @Cta"
         Leer_NomCta()                   'Checar cuenta de la cta de resultados
@@ -194,10 +197,6 @@ Public Class frmAud_BalGrl
             Me.Close()
         End If
         Cursor.Current = Cursors.Default
-
-        strAnoAnt = modAno
-        strBDCntAnt = modstrBDCnt
-        strCnnBDCntAnt = modstrcnnBDCnt
 
         ErrorProv.SetError(cmbAno, "")
         lblAno.Text = modAno

@@ -736,7 +736,7 @@ Public Class frmAud_EdoResAnu2
                         ' every third character. Example: "01+02-03" gives sub(01) + sub(02) -
                         ' sub(03).
                         strFor1 = CStr(dr1.Item("aFor1"))
-                        intL = (Len(strFor1.Trim) - 1) / 2 + 1
+                        intL = Fix((Len(strFor1.Trim) - 1) / 3 + 1)
                         decSum = 0
                         For intJ = 1 To intL
                             strNumX = Mid(strFor1, 3 * (intJ - 1) + 1, 2)
