@@ -156,7 +156,6 @@ Public Class frmAud_EdoResAnu2
         strClaveParametros = "0001"
         Leer_Parametros()
         Leer_Parametros2()
-        Dim hGrdCdx5 As IntPtr = grdCdx5.Handle     'Mono: una rejilla oculta sin ventana no acepta CurrentRowIndex
         Cursor.Current = Cursors.WaitCursor
         Exhibe_Grid()
         Cursor.Current = Cursors.Default

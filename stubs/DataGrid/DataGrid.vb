@@ -1,8 +1,9 @@
 ' Stand-in for Mono's System.Windows.Forms.DataGrid, which differs from .NET Framework's on an empty
 ' list: Mono reports CurrentRowIndex 0 (not -1), and setting it or Select(0) then throws
 ' IndexOutOfRangeException; and when a filtered list goes from empty to non-empty Mono keeps no rows
-' until the list is refreshed. The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely
-' on the .NET behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
+' until the list is refreshed; and Mono refuses CurrentRowIndex on a grid without a window (a hidden
+' one). The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely on the .NET
+' behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
 ' DataGrid.vbproj compiles this file with DATAGRID_BASE into GarvaNor.DataGrid.dll (the base class);
 ' the program compiles it without, so its System.Windows.Forms.DataGrid takes the place of Mono's.
 #If DATAGRID_BASE Then
@@ -20,6 +21,7 @@ Namespace Global.GarvaNor.Mono
                 Return If(Filas() = 0, -1, MyBase.CurrentRowIndex)
             End Get
             Set(ByVal value As Integer)
+                If Not IsHandleCreated Then CreateHandle()      ' Mono: a hidden grid has no window and refuses it
                 If Filas() > 0 Then Reintentar(Sub() MyBase.CurrentRowIndex = Math.Max(0, Math.Min(value, Filas() - 1)))
             End Set
         End Property
