@@ -27,6 +27,10 @@ Public Class frmAud_Menu
     Friend WithEvents mnuAuditar As New MenuItem("Auditoría de costos")
     Friend WithEvents mnuProcesos As New MenuItem("&Procesos")
     Friend WithEvents mnuManAcuDiaAnt As New MenuItem("Acumulado de días anteriores")
+    Friend WithEvents mnuContabilidad As New MenuItem("&Contabilidad")
+    Friend WithEvents mnuBalGrl As New MenuItem("Balance general")
+    Friend WithEvents mnuEdoResAnu As New MenuItem("Estado de resultados anual")
+    Friend WithEvents mnuCtaRes As New MenuItem("Cuenta de resultados del ejercicio")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
@@ -36,7 +40,8 @@ Public Class frmAud_Menu
         mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
         mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
         mnuCostos.MenuItems.AddRange(New MenuItem() {mnuRecetario, mnuAuditar})
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuProcesos, mnuSalir})
+        mnuContabilidad.MenuItems.AddRange(New MenuItem() {mnuBalGrl, mnuEdoResAnu, mnuCtaRes})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuProcesos, mnuContabilidad, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -146,6 +151,31 @@ Public Class frmAud_Menu
 
     Private Sub mnuManAcuDiaAnt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuManAcuDiaAnt.Click
         Abrir(New frmAud_ManAcuDiaAnt)
+    End Sub
+
+    Private Sub mnuBalGrl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuBalGrl.Click
+        Abrir(New frmAud_BalGrl)
+    End Sub
+
+    Private Sub mnuEdoResAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEdoResAnu.Click
+        Abrir(New frmAud_EdoResAnu2)
+    End Sub
+
+    ' La forma muestra el mes de operación de la contabilidad, que sólo leen Balance y Estado de resultados.
+    Private Sub mnuCtaRes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCtaRes.Click
+        Dim cnnBDCnt As New SqlClient.SqlConnection(modstrcnnBDCnt)
+        Dim cmdMes As New SqlClient.SqlCommand("SELECT CntPrm_MesOpe FROM CntPrm WHERE CntPrm_Cve = @Cve", cnnBDCnt)
+        cmdMes.Parameters.AddWithValue("@Cve", "0001")
+        Try
+            cnnBDCnt.Open()
+            modMesOpe = CStr(cmdMes.ExecuteScalar()).Trim
+        Catch ex As Exception
+            modMesOpe = ""
+        Finally
+            cnnBDCnt.Close()
+        End Try
+        modNomMes = Choose(Val(modMesOpe), "Enero", "Febrero", "Marzo", "Abril", "Mayo", "Junio", "Julio", "Agosto", "Septiembre", "Octubre", "Noviembre", "Diciembre")
+        Abrir(New frmAud_ManCtaRes)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click
