@@ -167,6 +167,9 @@ Public Class frmAud_BalGrl
         Loop
 
         bLoad = False
+        strAnoAnt = modAno
+        strBDCntAnt = modstrBDCnt
+        strCnnBDCntAnt = modstrcnnBDCnt
         Leer_Parametros()               'Lee los parámetros de la CB
         strNomCta = "EXEC sp_NomSub @Cta"
         Leer_NomCta()                   'Checar cuenta de la cta de resultados
@@ -194,10 +197,6 @@ Public Class frmAud_BalGrl
             Me.Close()
         End If
         Cursor.Current = Cursors.Default
-
-        strAnoAnt = modAno
-        strBDCntAnt = modstrBDCnt
-        strCnnBDCntAnt = modstrcnnBDCnt
 
         ErrorProv.SetError(cmbAno, "")
         lblAno.Text = modAno
@@ -285,6 +284,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Activo()
         Try
+            grdAct.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasAct.Clear()
             cnnBDCntAct.ConnectionString = modstrcnnBDCnt
             cnnBDCntAct.Open()
@@ -321,6 +321,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Pasivo()
         Try
+            grdPas.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasPas.Clear()
             cnnBDCntPas.ConnectionString = modstrcnnBDCnt
             cnnBDCntPas.Open()
@@ -357,6 +358,7 @@ Public Class frmAud_BalGrl
     End Sub
     Private Sub Exhibe_Capital()
         Try
+            grdCap.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasCap.Clear()
             cnnBDCntCap.ConnectionString = modstrcnnBDCnt
             cnnBDCntCap.Open()

@@ -182,9 +182,7 @@ Public Class frmAud_EdoResAnu2
                 ' the grid is reloaded and recalculated before printing.
                 If tbaPrincipal.Buttons(8).Enabled Then
                     Exhibe_Grid()
-                    Dim Thread As System.Threading.Thread
-                    Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-                    Thread.Start()
+                    Crear_EdoRes()
                 End If
                 Try
                     modRep = 20
@@ -299,9 +297,7 @@ Public Class frmAud_EdoResAnu2
             Case 8
                 Cursor.Current = Cursors.WaitCursor
                 Exhibe_Grid()
-                Dim Thread As System.Threading.Thread
-                Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-                Thread.Start()
+                Crear_EdoRes()
         End Select
     End Sub
 
@@ -315,7 +311,7 @@ Public Class frmAud_EdoResAnu2
 
     ''' <summary>
     ''' Checking converts the current figures. Unchecking reloads the grid and recalculates from the
-    ''' journal on a separate thread.
+    ''' journal.
     ''' </summary>
     Private Sub chkDll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDll.CheckedChanged
         Cursor.Current = Cursors.WaitCursor
@@ -325,9 +321,7 @@ Public Class frmAud_EdoResAnu2
             Exhibe_Grid()
             intMax = (cmbMes.SelectedIndex + 2) * davCdx.Count
             Parametros_ProgressBar()
-            Dim Thread As System.Threading.Thread
-            Thread = New System.Threading.Thread(AddressOf Crear_EdoRes)
-            Thread.Start()
+            Crear_EdoRes()
         End If
     End Sub
 
@@ -347,6 +341,7 @@ Public Class frmAud_EdoResAnu2
     Private Sub Exhibe_Grid()
         '20071003
         Try
+            grdCdx.DataSource = Nothing        'Mono: la rejilla no se recupera si su tabla se vuelve a llenar estando ligada
             dasCdx.Clear()
             cnnBDCnt.ConnectionString = modstrcnnBDCnt
             cnnBDCnt.Open()
@@ -740,7 +735,7 @@ Public Class frmAud_EdoResAnu2
                         ' every third character. Example: "01+02-03" gives sub(01) + sub(02) -
                         ' sub(03).
                         strFor1 = CStr(dr1.Item("aFor1"))
-                        intL = (Len(strFor1.Trim) - 1) / 2 + 1
+                        intL = Fix((Len(strFor1.Trim) - 1) / 3 + 1)
                         decSum = 0
                         For intJ = 1 To intL
                             strNumX = Mid(strFor1, 3 * (intJ - 1) + 1, 2)

@@ -28,16 +28,24 @@ Public Class frmAud_Menu
     Friend WithEvents mnuCostoVenta As New MenuItem("Cos&to de ventas")
     Friend WithEvents mnuConsultarCostoVenta As New MenuItem("Costo de venta por mes")
     Friend WithEvents mnuAsignarCtoVta As New MenuItem("Grupos y almacenes del costo de venta")
+    Friend WithEvents mnuProcesos As New MenuItem("&Procesos")
+    Friend WithEvents mnuManAcuDiaAnt As New MenuItem("Acumulado de días anteriores")
+    Friend WithEvents mnuContabilidad As New MenuItem("&Contabilidad")
+    Friend WithEvents mnuBalGrl As New MenuItem("Balance general")
+    Friend WithEvents mnuEdoResAnu As New MenuItem("Estado de resultados anual")
+    Friend WithEvents mnuCtaRes As New MenuItem("Cuenta de resultados del ejercicio")
     Friend WithEvents mnuSalir As New MenuItem("&Salir")
 
     Public Sub New()
         MyBase.New()
         mnuVentas.MenuItems.Add(mnuVtaTotDia)
+        mnuProcesos.MenuItems.Add(mnuManAcuDiaAnt)
         mnuVentas.MenuItems.AddRange(New MenuItem() {mnuFecSup, mnuFecCat, mnuFecSub, mnuFecPlu})
         mnuInvCom.MenuItems.AddRange(New MenuItem() {mnuInvFisAnu, mnuEntAnu, mnuSalAnu, mnuTraAnu, mnuMovAnu, New MenuItem("-"), mnuComSug, mnuComIns, mnuComPrv, mnuComGpo, mnuComTip})
         mnuCostos.MenuItems.AddRange(New MenuItem() {mnuRecetario, mnuAuditar})
+        mnuContabilidad.MenuItems.AddRange(New MenuItem() {mnuBalGrl, mnuEdoResAnu, mnuCtaRes})
         mnuCostoVenta.MenuItems.AddRange(New MenuItem() {mnuConsultarCostoVenta, mnuAsignarCtoVta})
-        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuCostoVenta, mnuSalir})
+        mnuPrincipal.MenuItems.AddRange(New MenuItem() {mnuVentas, mnuInvCom, mnuCostos, mnuCostoVenta, mnuProcesos, mnuContabilidad, mnuSalir})
         Me.Menu = mnuPrincipal
         Me.WindowState = FormWindowState.Maximized
         Me.Text = "Sistema Auditoria de Operación - " & modNombreEmpresa & " " & modAno
@@ -152,6 +160,35 @@ Public Class frmAud_Menu
     Private Sub mnuAsignarCtoVta_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAsignarCtoVta.Click
         modStaRep = 0
         Abrir(New frmAud_AsignarCtoVta)
+    End Sub
+
+    Private Sub mnuManAcuDiaAnt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuManAcuDiaAnt.Click
+        Abrir(New frmAud_ManAcuDiaAnt)
+    End Sub
+
+    Private Sub mnuBalGrl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuBalGrl.Click
+        Abrir(New frmAud_BalGrl)
+    End Sub
+
+    Private Sub mnuEdoResAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEdoResAnu.Click
+        Abrir(New frmAud_EdoResAnu2)
+    End Sub
+
+    ' La forma muestra el mes de operación de la contabilidad, que sólo leen Balance y Estado de resultados.
+    Private Sub mnuCtaRes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCtaRes.Click
+        Dim cnnBDCnt As New SqlClient.SqlConnection(modstrcnnBDCnt)
+        Dim cmdMes As New SqlClient.SqlCommand("SELECT CntPrm_MesOpe FROM CntPrm WHERE CntPrm_Cve = @Cve", cnnBDCnt)
+        cmdMes.Parameters.AddWithValue("@Cve", "0001")
+        Try
+            cnnBDCnt.Open()
+            modMesOpe = CStr(cmdMes.ExecuteScalar()).Trim
+        Catch ex As Exception
+            modMesOpe = ""
+        Finally
+            cnnBDCnt.Close()
+        End Try
+        modNomMes = Choose(Val(modMesOpe), "Enero", "Febrero", "Marzo", "Abril", "Mayo", "Junio", "Julio", "Agosto", "Septiembre", "Octubre", "Noviembre", "Diciembre")
+        Abrir(New frmAud_ManCtaRes)
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSalir.Click

@@ -50,6 +50,9 @@ Public Module modGlobales
     ' Inventarios y compras anuales (IVA de OpePrm)
     Public mIva0, mIva1, mIva2, mIva3 As Decimal
 
+    ' Contabilidad (CntPrm: selección de carpetas de venta)
+    Public strSelCarp As String
+
     ' Auditoría de recetas
     Public modAli, modBeb, modBas, modInsEq, modInsMo, modInsMp, modInsTot, modRecMax, modRecMc, modRecMin, modRecPv, modRecVer, modTotRec, modTotPlus, modPlus As Integer
 

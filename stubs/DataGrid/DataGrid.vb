@@ -1,8 +1,9 @@
 ' Stand-in for Mono's System.Windows.Forms.DataGrid, which differs from .NET Framework's on an empty
 ' list: Mono reports CurrentRowIndex 0 (not -1), and setting it or Select(0) then throws
 ' IndexOutOfRangeException; and when a filtered list goes from empty to non-empty Mono keeps no rows
-' until the list is refreshed. The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely
-' on the .NET behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
+' until the list is refreshed; and Mono refuses CurrentRowIndex on a grid without a window (a hidden
+' one). The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely on the .NET
+' behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
 ' DataGrid.vbproj compiles this file with DATAGRID_BASE into GarvaNor.DataGrid.dll (the base class);
 ' the program compiles it without, so its System.Windows.Forms.DataGrid takes the place of Mono's.
 #If DATAGRID_BASE Then
@@ -20,9 +21,7 @@ Namespace Global.GarvaNor.Mono
                 Return If(Filas() = 0, -1, MyBase.CurrentRowIndex)
             End Get
             Set(ByVal value As Integer)
-                ' Mono moves the current row only once the grid has a window handle, which a hidden grid
-                ' that a form walks row by row (cost of sales: grdGpo, grdAlm) never gets by being shown.
-                If Not IsHandleCreated Then CreateHandle()
+                If Not IsHandleCreated Then CreateHandle()      ' Mono: a hidden grid has no window and refuses it
                 If Filas() > 0 Then Reintentar(Sub() MyBase.CurrentRowIndex = Math.Max(0, Math.Min(value, Filas() - 1)))
             End Set
         End Property
@@ -33,6 +32,12 @@ Namespace Global.GarvaNor.Mono
 
         Public Shadows Sub UnSelect(ByVal row As Integer)
             If row >= 0 AndAlso row < Filas() Then Reintentar(Sub() MyBase.UnSelect(row))
+        End Sub
+
+        ' Focus also meets Mono's stale rows when a list went from empty back to rows (a RowFilter cleared,
+        ' as after the cost-of-sales chart of the blank first row); the exception would end the program.
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            Reintentar(Sub() MyBase.OnEnter(e))
         End Sub
 
         ' Mono's rows are stale (see above): refresh the list once and try again.

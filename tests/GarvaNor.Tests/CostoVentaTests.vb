@@ -158,6 +158,18 @@ Public Class CostoVentaTests
     End Sub
 
     <Fact>
+    Public Sub Grafica_justo_despues_de_calcular_toma_el_renglon_en_blanco_y_la_tabla_sigue_en_pantalla()
+        Using frm = Calcular()
+            Dim ventanas = ConVentanas(Sub() Boton(frm, 6))
+            Assert.Equal("", ventanas(0).Reporte.Parametros("Titulo"))
+            Assert.Equal(0, CType(ventanas(0).Reporte.Origen, DataTable).Rows.Count)
+            ' The view went empty and back: the grid shows every row and still takes the focus (Mono stand-in)
+            Assert.Equal(6, Renglones(frm))
+            frm.grdCdx.Focus()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AsignarCv_abre_la_asignacion_y_marca_las_cifras_para_recalcular()
         Using frm = Calcular()
             Dim ventanas = ConVentanas(Sub() Boton(frm, 10))
