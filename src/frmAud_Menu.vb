@@ -82,26 +82,10 @@ Public Class frmAud_Menu
         modStaRep = 0
         modTip = 5          ' cmbTip en "Todos"
         modDias = "30"      ' días de la compra sugerida
-        modVecCom = Leer_VecCom()
         modFechas = ""      ' la ventana de reportes los lee en el 45 (RangoFechas, Categoria)
         modTit = ""
         Abrir(frmForma)
     End Sub
-
-    ''' <summary>
-    ''' Opciones de compras de OpePrm (posición 55: calcular al abrir; 63: reporte especial). La forma de
-    ''' inventarios las vuelve a leer; la de compras sólo las consulta.
-    ''' </summary>
-    Private Function Leer_VecCom() As String
-        Using cnn As New SqlClient.SqlConnection(modstrcnnBDOpe)
-            cnn.Open()
-            Dim cmd As New SqlClient.SqlCommand("SELECT OpePrm_VecCom FROM OpePrm WHERE OpePrm_Cve = @Cve", cnn)
-            cmd.Parameters.AddWithValue("@Cve", "0001")
-            Dim objVec As Object = cmd.ExecuteScalar()
-            If objVec Is Nothing OrElse IsDBNull(objVec) Then Return StrDup(100, "0")
-            Return CStr(objVec)
-        End Using
-    End Function
 
     Private Sub mnuInvFisAnu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuInvFisAnu.Click
         AbrirAnual(New frmAud_ConsultaAnualIns2, 61)
