@@ -196,7 +196,12 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 Inicializar_filtros()
                 bolLoad = False
                 Exhibe_grid()
-                Cargar_EntradasAnual()
+                ' Recomputes as Calcular does: counts for 61, receipts (as 37) for 45.
+                Select Case modRep
+                    Case 61 : Cargar_InventarioFisicoAnual()
+                    Case 45 : modRep = 37 : Cargar_EntradasAnual() : modRep = 45
+                    Case Else : Cargar_EntradasAnual()
+                End Select
 
                 Procesa_grid()
                 Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -364,7 +369,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 davCdx2.RowFilter = strFiltro
                 modConcepto = txtNum.Text & " " & strNomNum
                 Select Case modRep
-                    Case 34
+                    Case 61
                         ' Exceptions are swallowed, and the audit entry below is still written.
                         Try
 
@@ -372,7 +377,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
                             modRep = 36
                             modDataView = davCdx2
                             frmImp.ShowDialog()
-                            modRep = 34
+                            modRep = 61
                             strFiltro = strFiltroA
                             davCdx.RowFilter = strFiltro
                             grdCdx.Select(intS)
@@ -432,7 +437,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
             Case 10 'Cambiar
                 Select Case modRep
-                    Case 34
+                    Case 61
                         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
                         Cargar_InventarioFisicoAnual()
                         Procesa_grid()

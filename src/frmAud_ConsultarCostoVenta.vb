@@ -308,7 +308,7 @@ Partial Public Class frmAud_ConsultarCostoVenta
                 davCdx2.RowFilter = strFiltro
 
                 modFiltros = "Costo de Venta Anual a " & cmbMes.SelectedItem & " del " & modAno & "    " & mFilGpo & "   " & mFilAlm
-                modRep = 65
+                modRep = 66
                 modDataView = davCdx2
                 frmImp.ShowDialog()
 
