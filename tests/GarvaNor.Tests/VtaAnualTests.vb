@@ -34,9 +34,7 @@ Public Class VtaAnualTests
     <Fact>
     Public Sub Un_indicador_sin_dias_muestra_total_anual_cero()
         Using frm = Abrir()
-            ' Under Mono an empty read-only DataGrid keeps CurrentRowIndex at 0 (not -1 as on .NET), so the
-            ' form's Select(0) fails: once in Exhibe_grid (message box) and once in Procesa_grid, after the totals.
-            ConVentanas(Sub() Assert.Throws(Of IndexOutOfRangeException)(Sub() frm.cmbVta.SelectedIndex = 1))   ' Iva: no rows
+            Assert.Empty(ConVentanas(Sub() frm.cmbVta.SelectedIndex = 1))   ' Iva: no rows, no message
             Assert.Equal(0, CType(frm.grdVenta.DataSource, DataView).Count)
             Assert.Equal("0.00", frm.lbl01.Text)
             Assert.Equal("0.00", frm.lblAnual.Text)
