@@ -171,6 +171,8 @@ Public Class frmAud_BalGrl
         strBDCntAnt = modstrBDCnt
         strCnnBDCntAnt = modstrcnnBDCnt
         Leer_Parametros()               'Lee los parámetros de la CB
+        Nombre_Mes()
+        Calcular_UltDia()
         strNomCta = "EXEC sp_NomSub @Cta"
         Leer_NomCta()                   'Checar cuenta de la cta de resultados
         If strCtaM123 <> Nothing Then
@@ -200,8 +202,6 @@ Public Class frmAud_BalGrl
 
         ErrorProv.SetError(cmbAno, "")
         lblAno.Text = modAno
-        Nombre_Mes()
-        Calcular_UltDia()
         lblNomMes.Text = modNomMes
         modMesOpe = StrDup(2 - Len(modMesOpe.Trim()), "0") & modMesOpe.Trim()
 
@@ -388,7 +388,6 @@ Public Class frmAud_BalGrl
             decTot = decTot + CDec(davCap.Item(grdCap.CurrentRowIndex)("aTot"))
         Next
         decCap = decTot
-        lblCap.Text = Format(decCap, "#,##0.00").ToString
         If grdCap.CurrentRowIndex <> -1 Then
             grdCap.CurrentRowIndex = 0
             grdCap.Select(grdCap.CurrentRowIndex)
@@ -843,6 +842,8 @@ Public Class frmAud_BalGrl
                 Loop
 
                 Leer_Parametros()               'Lee los parámetros de la CB
+                Nombre_Mes()
+                Calcular_UltDia()
                 strNomCta = "EXEC sp_NomSub @Cta"
                 Leer_NomCta()                   'Checar cuenta de la cta de resultados
 

@@ -135,11 +135,30 @@ Public Class ContabilidadTests
     End Sub
 
     <Fact>
+    Public Sub Balance_conserva_el_capital_tras_imprimir_y_toma_el_mes_del_otro_ano()
+        Dim strBD2025 As String = "BDCnt_" & modClaveLicencia & "_2025"
+        Datos(strBD2025)
+        Sql(strBD2025, "UPDATE CntPrm SET CntPrm_MesOpe = '12'")
+        Dim frm As New frmAud_BalGrl
+        frm.Show()
+        ConVentanas(Sub() Boton(frm, 2))
+        Assert.Equal("12,500.00", frm.lblCap.Text)                  ' capital + result, as on opening
+        frm.cmbAno.SelectedItem = "2025"
+        Assert.Equal("Diciembre", frm.lblNomMes.Text)
+        Assert.Equal("Diciembre 2025", ConVentanas(Sub() Boton(frm, 2)).Single().Reporte.Parametros("MesOpeNom"))
+        frm.Close()
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub Balance_sin_cuenta_de_resultados_abre_la_forma_de_la_cuenta_y_se_cierra()
         Dim strCnnAntes As String = modstrcnnBDCnt
         Sql(modstrBDCnt, "UPDATE CntPrm SET CntPrm_CtaRes = '3105 0009'")
+        modNomMes = ""
+        Dim strMes As String = Nothing
         Dim frm As New frmAud_BalGrl
-        Dim ventanas = ConVentanas(Sub() frm.Show())
+        Dim ventanas = ConVentanas(Sub() frm.Show(), Sub(v) If TypeOf v Is frmAud_ManCtaRes Then strMes = CType(v, frmAud_ManCtaRes).lblNomMes.Text)
+        Assert.Equal("Marzo", strMes)                               ' the month it shows
         Assert.Equal({"Consulta no autorizada ", "Sistema Auditoria de Operación - Definir Cuenta de Resultado del Ejercicio"}, ventanas.Select(Function(v) v.Titulo).Distinct().ToArray())
         Assert.False(frm.Visible)
         frm.Dispose()
