@@ -226,13 +226,6 @@ Public Class frmAud_EdoResAnu2
                 davCdx2 = datCdx.DefaultView
                 strFiltro = "(aCon = " & PreparaStr(davCdx(grdCdx.CurrentRowIndex).Item("aCon").ToString.Trim) & ")"
                 davCdx2.RowFilter = strFiltro
-                If chkDll.Checked Then
-                    davCdx = New DataView
-                    davCdx = davCdx2
-                    Calcular_Dolares()
-                    davCdx2 = New DataView
-                    davCdx2 = davCdx
-                End If
                 Try
                     modFecImp = dtpFecImp.Value.ToShortDateString
                     modFecSta = " "

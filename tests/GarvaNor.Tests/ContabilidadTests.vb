@@ -226,6 +226,20 @@ Public Class ContabilidadTests
     End Sub
 
     <Fact>
+    Public Sub Estado_de_resultados_en_dolares_la_grafica_de_barras_no_cambia_la_pantalla()
+        Using frm As New frmAud_EdoResAnu2
+            frm.Show()
+            Boton(frm, 8)
+            frm.chkDll.Checked = True
+            Dim rpt = ConVentanas(Sub() Boton(frm, 4)).Single().Reporte    ' row 0: Ventas, group 1
+            Assert.Equal(250D, CDec(Fila(rpt, "001")("Ene")))
+            Dim davGrid = CType(frm.grdCdx.DataSource, DataView)
+            Assert.Equal(250D, CDec(davGrid(0)("Ene")))                ' the grid keeps its dollars
+            Assert.Same(davGrid, Campo(frm, "davCdx"))                  ' what later prints use
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Estado_de_resultados_grafica_de_pastel_en_pesos_y_en_dolares()
         Using frm As New frmAud_EdoResAnu2
             frm.Show()
