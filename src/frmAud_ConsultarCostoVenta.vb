@@ -373,7 +373,8 @@ Partial Public Class frmAud_ConsultarCostoVenta
         decPorFac = Math.Round(decPorFac, 2)
 
         ' With Ventas unchecked, sales and their percentage are zeroed so the report prints no
-        ' sales figures. decPorFac has already been computed from decFac at this point.
+        ' sales figures. decPorFac has already been computed from decFac, the month's own sales,
+        ' which Calcular_CostoVenta reads whether Ventas is checked or not.
         If chkVta.Checked = True Then
             mMsgVta = "VENTAS"
         Else
@@ -930,39 +931,39 @@ Partial Public Class frmAud_ConsultarCostoVenta
         Carga_Vista()
 
         'Facturas
+        strFilTip = "(aTip = " & PreparaStr("F") & ")"
+        intMax = cmbMes.SelectedIndex + 1
+        Parametros_ProgressBar()
+        For intMes = 1 To cmbMes.SelectedIndex + 1
+            PBar1.PerformStep()
+
+            strFilMes = "(aMes = " & PreparaStr(intMes.ToString) & ")"
+
+            strSum = "SELECT SUM(aExt) FROM vwMov WHERE " & strFilMes & " AND " & strFilTip & " AND " & strFilGpo
+            cmdSum = New SqlCommand(strSum, cnnBDOpe)
+            Try
+                decMes = cmdSum.ExecuteScalar
+            Catch ex As Exception
+                decMes = 0
+            End Try
+            vFac(intMes) = decMes
+        Next
+        'Cálculo 
+        For intMes = 1 To 12
+            vCto(intMes) = vFac(intMes)
+            vFac(13) = vFac(13) + vFac(intMes)
+        Next
+
+        'Totales
+        vCto(13) = vFac(13)
+
+        If chkRepAnu.Checked = True Then
+            decFac = vFac(13)
+        Else
+            decFac = vFac(cmbMes.SelectedIndex + 1)
+        End If
+
         If chkVta.Checked = True Then
-            strFilTip = "(aTip = " & PreparaStr("F") & ")"
-            intMax = cmbMes.SelectedIndex + 1
-            Parametros_ProgressBar()
-            For intMes = 1 To cmbMes.SelectedIndex + 1
-                PBar1.PerformStep()
-
-                strFilMes = "(aMes = " & PreparaStr(intMes.ToString) & ")"
-
-                strSum = "SELECT SUM(aExt) FROM vwMov WHERE " & strFilMes & " AND " & strFilTip & " AND " & strFilGpo
-                cmdSum = New SqlCommand(strSum, cnnBDOpe)
-                Try
-                    decMes = cmdSum.ExecuteScalar
-                Catch ex As Exception
-                    decMes = 0
-                End Try
-                vFac(intMes) = decMes
-            Next
-            'Cálculo 
-            For intMes = 1 To 12
-                vCto(intMes) = vFac(intMes)
-                vFac(13) = vFac(13) + vFac(intMes)
-            Next
-
-            'Totales
-            vCto(13) = vFac(13)
-
-            If chkRepAnu.Checked = True Then
-                decFac = vFac(13)
-            Else
-                decFac = vFac(cmbMes.SelectedIndex + 1)
-            End If
-
             strCve = "04"
             strDes = "VENTAS"
             Carga_Vista()

@@ -125,6 +125,19 @@ Public Class CostoVentaTests
     End Sub
 
     <Fact>
+    Public Sub Imprimir_el_mes_sin_ventas_da_el_porcentaje_facturado_sobre_las_ventas_del_mes()
+        Using frm = Abrir()
+            frm.chkVta.Checked = True
+            frm.chkCtoVta.Checked = True
+            frm.cmbMes.SelectedIndex = 0
+            Assert.Equal("25.00%", ConVentanas(Sub() Boton(frm, 4)).Single().Reporte.Parametros("PorcFac"))     ' January: 500 / 2,000
+            frm.chkVta.Checked = False
+            frm.cmbMes.SelectedIndex = 2
+            Assert.Equal("40.00%", ConVentanas(Sub() Boton(frm, 4)).Single().Reporte.Parametros("PorcFac"))     ' March: 400 / 1,000, not over January's
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Imprimir_sin_grupos_asignados_avisa_y_no_imprime()
         Sql(modstrBDOpe, "UPDATE OpeGpo SET OpeGpo_Scv = '0'")
         Dim intAntes As Integer = Sql(modstrBDOpe, "SELECT * FROM OpeSeguridad").Rows.Count
