@@ -257,8 +257,8 @@ Partial Public Class frmAud_ManAcuDiaAnt
                                                         decCanImp(intLoc) += CDec(Val(Mid(strLinea, 70, 8)))
                                                         intCanReg(intLoc) += 1
                                                         If Mid(strLinea, 66, 1) = "." Then
-                                                            decCanUniTot += CInt(Val(Mid(strLinea, 61, 8)))
-                                                            decCanUni(intLoc) += CInt(Val(Mid(strLinea, 61, 8)))
+                                                            decCanUniTot += CDec(Val(Mid(strLinea, 61, 8)))
+                                                            decCanUni(intLoc) += CDec(Val(Mid(strLinea, 61, 8)))
 
                                                             decCanPluCanc = Val(Mid(strLinea, 61, 8))
                                                             decCanMroCanc = Val(Mid(strLinea, 61, 8))
@@ -303,7 +303,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
                                                         ' quantity is the single digit at column 29. The
                                                         ' same rule applies to cancellations.
                                                         If Mid(strLinea, 66, 1) = "." Then
-                                                            decUniTot += CInt(Val(Mid(strLinea, 61, 8)))
+                                                            decUniTot += CDec(Val(Mid(strLinea, 61, 8)))
                                                             decUni(intLoc) += CDec(Val(Mid(strLinea, 61, 8)))
                                                             decCanPlu = Val(Mid(strLinea, 61, 8))
                                                             decCanMro = Val(Mid(strLinea, 61, 8))
