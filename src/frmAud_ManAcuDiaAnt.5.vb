@@ -180,9 +180,10 @@ Partial Public Class frmAud_ManAcuDiaAnt
     ''' <summary>
     ''' The file is fixed-width: columns 1-5 hold the item key and columns 20-43 the name. The key
     ''' is compared untrimmed, so strNumPlu must match all 5 characters as stored. If no line
-    ''' matches with a non-blank name, strNomPlu keeps its previous value.
+    ''' matches with a non-blank name, strNomPlu is left blank.
     ''' </summary>
     Private Sub Asignar_nombreCompleto()
+        strNomPlu = ""
         Try
             FileOpen(5, strPathTrf & "\" & strPluToCsv, OpenMode.Input)
             While Not EOF(5)
