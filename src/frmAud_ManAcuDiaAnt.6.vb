@@ -285,15 +285,15 @@ Partial Public Class frmAud_ManAcuDiaAnt
     End Function
 
     Private Sub Alta_plu()
-        Ejecutar("INSERT IGNORE INTO AnvPlu (AnvPlu_Plu, AnvPlu_Tip) VALUES (@p0, @p1)", strNumPlu, Tipo_plu())
+        Ejecutar("INSERT INTO AnvPlu (AnvPlu_Plu, AnvPlu_Tip) SELECT @p0, @p1 WHERE NOT EXISTS (SELECT * FROM AnvPlu WHERE AnvPlu_Plu = @p0)", strNumPlu, Tipo_plu())
     End Sub
 
     Private Sub Alta_pluLoc()
-        Ejecutar("INSERT IGNORE INTO AnvPluLoc (AnvPluLoc_Plu, AnvPluLoc_Loc) VALUES (@p0, @p1)", strNumPlu, intLoc.ToString)
+        Ejecutar("INSERT INTO AnvPluLoc (AnvPluLoc_Plu, AnvPluLoc_Loc) SELECT @p0, @p1 WHERE NOT EXISTS (SELECT * FROM AnvPluLoc WHERE AnvPluLoc_Plu = @p0 AND AnvPluLoc_Loc = @p1)", strNumPlu, intLoc.ToString)
     End Sub
 
     Private Sub Alta_pluMro()
-        Ejecutar("INSERT IGNORE INTO AnvPluMro (AnvPluMro_Plu, AnvPluMro_Mro) VALUES (@p0, @p1)", strNumPlu, strNumMro)
+        Ejecutar("INSERT INTO AnvPluMro (AnvPluMro_Plu, AnvPluMro_Mro) SELECT @p0, @p1 WHERE NOT EXISTS (SELECT * FROM AnvPluMro WHERE AnvPluMro_Plu = @p0 AND AnvPluMro_Mro = @p1)", strNumPlu, strNumMro)
     End Sub
 
     ''' <summary>
@@ -340,7 +340,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
             intPluM = intPluDifMro
         End If
         Grabar_Suma("UPDATE AnvVtaMro SET AnvVtaMro_Importe = AnvVtaMro_Importe + @p3, AnvVtaMro_Unidades = AnvVtaMro_Unidades + @p4, " &
-                    "AnvVtaMro_PlusDif = GREATEST(AnvVtaMro_PlusDif, @p5), AnvVtaMro_CancImporte = AnvVtaMro_CancImporte + @p6, " &
+                    "AnvVtaMro_PlusDif = CASE WHEN AnvVtaMro_PlusDif > @p5 THEN AnvVtaMro_PlusDif ELSE @p5 END, AnvVtaMro_CancImporte = AnvVtaMro_CancImporte + @p6, " &
                     "AnvVtaMro_CancUnidades = AnvVtaMro_CancUnidades + @p7, AnvVtaMro_CancRegistros = AnvVtaMro_CancRegistros + @p8, " &
                     "AnvVtaMro_Tarjetas = AnvVtaMro_Tarjetas + @p9, AnvVtaMro_TarNum = AnvVtaMro_TarNum + @p10, AnvVtaMro_Propina = AnvVtaMro_Propina + @p11, " &
                     "AnvVtaMro_ProNum = AnvVtaMro_ProNum + @p12, AnvVtaMro_Cuentas = AnvVtaMro_Cuentas + @p13, AnvVtaMro_Notas = AnvVtaMro_Notas + @p14, " &
