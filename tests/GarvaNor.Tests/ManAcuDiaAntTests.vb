@@ -236,6 +236,30 @@ Public Class ManAcuDiaAntTests
     End Sub
 
     <Fact>
+    Public Sub Las_unidades_fraccionarias_y_un_plu_sin_catalogo_se_acumulan_tal_cual()
+        ' 1.5 kg twice, 3 units, a PLU missing from the catalogue after a named one, 2.5 kg cancelled.
+        Directory.CreateDirectory(strRaiz & "/BDrive/ZBack1")
+        File.WriteAllBytes(strRaiz & "/BDrive/ZBack1/BK05042026.zip", Respaldo_diario({"ORDER1",
+            Cuenta("13", "00200.00", "00032.00", "02", "0007", "JUAN", "1", "1"),
+            Articulo("13", " ", "11202", "CARNE KG", "00075.00", "0007", "1", 61, "00001.50"),
+            Articulo("13", "3", "11201", "TACOS", "00090.00", "0007", "1"),
+            Articulo("13", "1", "33301", "NUEVO", "00010.00", "0007", "1"),
+            Articulo("13", " ", "11202", "CARNE KG", "00025.00", "0007", "1", 61, "00001.50"),
+            Articulo("13", " ", "11202", "CARNE KG", "00125.00", "0007", "1", 30, "V", 61, "00002.50")}))
+        Using frm = Abrir(#5/4/2026#, #5/4/2026#)
+            Assert.Empty(ConVentanas(Sub() Boton(frm, 2)))
+        End Using
+        Assert.Equal("7.0000|2.5000|3", Valor("SELECT CONCAT(AnvVtaTot_Unidades, '|', AnvVtaTot_CancUnidades, '|', AnvVtaTot_PlusDif) FROM AnvVtaTot"))
+        Assert.Equal("7.0000|2.5000|3", Valor("SELECT CONCAT(AnvVtaLoc_Unidades, '|', AnvVtaLoc_CancUnidades, '|', AnvVtaLoc_PlusDif) FROM AnvVtaLoc"))
+        Assert.Equal("", Valor("SELECT AnvVtaPlu_NombLar FROM AnvVtaPlu WHERE AnvVtaPlu_Plu = '33301'"))
+        Assert.Equal(3, CInt(Valor("SELECT AnvVtaMro_PlusDif FROM AnvVtaMro")))
+        Using frmVta As New frmAud_VtaTotDia
+            frmVta.Show()
+            Assert.Equal("7", frmVta.lblPlus.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Un_dia_sin_respaldo_avisa_que_no_existe_la_venta()
         Using frm = Abrir(#3/9/2026#, #3/9/2026#)
             Dim ventanas = ConVentanas(Sub() Boton(frm, 2))
