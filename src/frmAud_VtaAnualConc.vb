@@ -283,7 +283,6 @@ Public Class frmAud_VtaAnualConc
             dapVenta.SelectCommand = New SqlCommand(strVenta, cnnBDANV)
             dasVenta = New DataSet
             dapVenta.Fill(dasVenta, "grdVenta")
-            ' When the procedure returns no rows, davVenta and the grid keep the previous data.
             If dasVenta.Tables("grdVenta").Rows.Count > 0 Then
                 Dim drw As DataRow
                 datVenta = dasVenta.Tables("grdVenta").Clone
@@ -304,10 +303,9 @@ Public Class frmAud_VtaAnualConc
                     datVenta.ImportRow(drw)
                 Next
                 grdVenta.DataSource = datVenta
-
-                davVenta = New DataView
-                davVenta = dasVenta.Tables("grdVenta").DefaultView
             End If
+            ' With no rows the grid and the print show an empty table, not the previous data.
+            davVenta = dasVenta.Tables("grdVenta").DefaultView
 
         Catch exc As Exception
             MsgBox(exc.Message)

@@ -46,6 +46,23 @@ Public Class VtaAnualConcTests
     End Sub
 
     <Fact>
+    Public Sub Una_localizacion_sin_datos_muestra_e_imprime_vacio()
+        Using frm = Abrir()
+            frm.cmbLoc.SelectedIndex = 2
+            frm.cmbLoc.SelectedIndex = 5
+            Assert.Empty(Renglones(frm))
+            Dim rpt = ConVentanas(Sub() Boton(frm, 4)).Single().Reporte
+            Assert.Equal(0, CType(rpt.Origen, DataTable).Rows.Count)
+            Assert.Equal("Localización 5", rpt.Parametros("Titulo"))
+        End Using
+        ' No indicators at all: an empty print, no error message.
+        Sql(modstrBDANV, "DELETE FROM AnvTit")
+        Using frm = Abrir()
+            Assert.Equal(0, CType(ConVentanas(Sub() Boton(frm, 4)).Single().Reporte.Origen, DataTable).Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Grafica_de_barras_del_renglon_elegido()
         Using frm = Abrir()
             frm.grdVenta.CurrentRowIndex = 1          ' Ventas netas
