@@ -293,6 +293,7 @@ Public Class frmAud_FecPlu
             Exhibe_grid()
             Procesa_grid()
         End If
+        tbaPrincipal.Buttons(10).Enabled = chkCto.Checked
     End Sub
 
     Private Sub txtPlu_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPlu.TextChanged

@@ -98,6 +98,20 @@ Public Class VtaFecPluTests
     End Sub
 
     <Fact>
+    Public Sub Cambiar_el_tipo_despues_de_costear_permite_costear_otra_vez()
+        Using frm = Abrir()
+            frm.chkCto.Checked = True
+            frm.cmbTipo.SelectedIndex = 1           ' Bebidas
+            Boton(frm, 10)
+            frm.cmbTipo.SelectedIndex = 3           ' Todo
+            Assert.True(frm.tbaPrincipal.Buttons(10).Enabled)
+            frm.cmbCat.SelectedIndex = 3
+            Dim dat = CType(ConVentanas(Sub() Boton(frm, 4)).Single().Reporte.Origen, DataTable)
+            Assert.Equal(27.25D, CDec(dat.Select("aPlu = '11001'")(0)("aCto")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sin_conexion_a_operacion_muestra_las_ventas_sin_costeo()
         Dim strPsw As String = modPswSql, strCnn As String = modstrcnnBDOpe
         modPswSql = "otra"
