@@ -54,9 +54,11 @@ Public Class frmAud_ConsultaGrupos
                 End If
             Case 3          'Imprime el Reporte
                 Try
+                    Dim intRep As Integer = modRep
                     modRep = 7
                     modDataView = davGpo
                     frmImp.ShowDialog()
+                    modRep = intRep
                     strTipo = "R"
                     strActividad = "Reporte: Catálogo de Grupos"
                     Call Registra_seguridad()

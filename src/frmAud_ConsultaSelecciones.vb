@@ -52,9 +52,11 @@ Public Class frmAud_ConsultaSelecciones
                 End If
             Case 3          'Imprime el Reporte
                 Try
+                    Dim intRep As Integer = modRep
                     modRep = 8
                     modDataView = davSel
                     frmImp.ShowDialog()
+                    modRep = intRep
                     strTipo = "R"
                     strActividad = "Reporte: Catálogo de Selecciones"
                     Call Registra_seguridad()

@@ -54,9 +54,11 @@ Public Class frmAud_ConsultarAlmacen
                 End If
             Case 3          'Imprime el Reporte
                 Try
+                    Dim intRep As Integer = modRep
                     modRep = 25
                     modDataView = davAlm
                     frmImp.ShowDialog()
+                    modRep = intRep
                     strTipo = "R"
                     strActividad = "Reporte: Catálogo de Almacenes"
                     Call Registra_seguridad()
