@@ -216,6 +216,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
                             dr3 = dasIni.Tables("tblIni").Rows(0)
                         Catch ex As Exception
+                            dr3 = Nothing
                         End Try
 
                         strIni = "SELECT * FROM vwCif2 WHERE aCve = " & PreparaStr(txtAlo.Text & strClave)
@@ -227,6 +228,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
                             dr5 = dasIni.Tables("tblIni").Rows(0)
                         Catch ex As Exception
+                            dr5 = Nothing
                         End Try
 
                         Asignar_CostoInvFisicoAnual()
