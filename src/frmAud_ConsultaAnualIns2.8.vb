@@ -16,17 +16,15 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub Cargar_InventarioFisicoAnual()
 
 
-        If davCdx.Count > 0 Then
+        If datCdx.Rows.Count > 0 Then
 
-            intMax = davCdx.Count
+            intMax = datCdx.Rows.Count
             Parametros_ProgressBar()
 
             cnnBDOpeIni.ConnectionString = modstrcnnBDOpe
             cnnBDOpeIni.Open()
 
-            ' The number of steps comes from davCdx.Count, but each row is taken by position from
-            ' table tabCdx, so the view and the table must hold the same rows in the same order.
-            For intI = 0 To davCdx.Count - 1
+            For intI = 0 To datCdx.Rows.Count - 1
                 PBar1.PerformStep()
                 Try
 
@@ -192,12 +190,12 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub Cargar_CostoInventarioFisicoAnual()
 
 
-        If davCdx.Count > 0 Then
+        If datCdx.Rows.Count > 0 Then
 
-            intMax = davCdx.Count
+            intMax = datCdx.Rows.Count
             Parametros_ProgressBar()
 
-            For intI = 0 To davCdx.Count - 1
+            For intI = 0 To datCdx.Rows.Count - 1
                 PBar1.PerformStep()
                 Try
 
@@ -381,7 +379,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub Cargar_EntradasAnual()
 
 
-        If davCdx.Count > 0 Then
+        If datCdx.Rows.Count > 0 Then
             strMov = "SELECT * FROM vwMov "
 
             cnnBDOpeMov.ConnectionString = modstrcnnBDOpe
@@ -392,10 +390,10 @@ Partial Public Class frmAud_ConsultaAnualIns2
             cnnBDOpeMov.Dispose()
             Define_strFilTip()
 
-            intMax = davCdx.Count
+            intMax = datCdx.Rows.Count
             Parametros_ProgressBar()
 
-            For intI = 0 To davCdx.Count - 1
+            For intI = 0 To datCdx.Rows.Count - 1
                 PBar1.PerformStep()
                 Try
 
@@ -561,7 +559,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub Cargar_CostoEntradasAnual()
 
 
-        If davCdx.Count > 0 Then
+        If datCdx.Rows.Count > 0 Then
             strMov = "SELECT * FROM vwMov "
 
             cnnBDOpeMov.ConnectionString = modstrcnnBDOpe
@@ -572,10 +570,10 @@ Partial Public Class frmAud_ConsultaAnualIns2
             cnnBDOpeMov.Dispose()
             Define_strFilTip()
 
-            intMax = davCdx.Count
+            intMax = datCdx.Rows.Count
             Parametros_ProgressBar()
 
-            For intI = 0 To davCdx.Count - 1
+            For intI = 0 To datCdx.Rows.Count - 1
                 PBar1.PerformStep()
                 Try
 

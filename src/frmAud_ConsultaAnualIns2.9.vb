@@ -413,10 +413,10 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
     ''' <summary>
     ''' Loads the movements, then fills one yearly row per supply item in tabCdx. With no items in
-    ''' the view it returns before opening the connection.
+    ''' the table it returns before opening the connection.
     ''' </summary>
     Private Sub Cargar_Movimientos()
-        If davCdx.Count <= 0 Then
+        If datCdx.Rows.Count <= 0 Then
             Exit Sub
         End If
 
@@ -432,10 +432,10 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
         ' The item count is stored before the progress bar is set up, and each loop pass makes one
         ' PerformStep.
-        intMax = davCdx.Count
+        intMax = datCdx.Rows.Count
         Parametros_ProgressBar()
 
-        For intI = 0 To davCdx.Count - 1
+        For intI = 0 To datCdx.Rows.Count - 1
             PBar1.PerformStep()
             Try
                 ' dr4 is the row the month routines write into, so it must be assigned before

@@ -788,8 +788,8 @@ Public Class frmAud_ConsultarAnualIns
         Leer_Mov2()
         davMov2.Sort = "aFec, aNum, aFac"
 
-        If davCdx.Count > 0 Then
-            intMax = davCdx.Count
+        If datCdx.Rows.Count > 0 Then
+            intMax = datCdx.Rows.Count
             Parametros_ProgressBar()
 
             ' Both connections are opened once here and stay open for the whole loop. Leer_Mov and
@@ -799,7 +799,7 @@ Public Class frmAud_ConsultarAnualIns
             cnnBDOpeIni.Open()
             cnnBDOpeMov.ConnectionString = modstrcnnBDOpe
             cnnBDOpeMov.Open()
-            For intI = 0 To davCdx.Count - 1
+            For intI = 0 To datCdx.Rows.Count - 1
                 PBar1.PerformStep()
 
                 Try
