@@ -60,8 +60,8 @@ Partial Public Class frmAud_ConsultaAnualIns2
         '----------------------------------------------------------------------------------------------
         strMov2 = "SELECT * FROM vwMov "
         Leer_Mov2()
-        If datCdx.Rows.Count > 0 Then
-            intMax = datCdx.Rows.Count
+        If davCdx.Count > 0 Then
+            intMax = davCdx.Count
             Parametros_ProgressBar()
             ' Both connections stay open for the whole loop because Calcular_InvFisicoInicial
             ' reuses cnnBDOpeIni once per item. They are closed only after the last row.
@@ -69,9 +69,11 @@ Partial Public Class frmAud_ConsultaAnualIns2
             cnnBDOpeIni.Open()
             cnnBDOpeMov.ConnectionString = ModstrcnnBDOpe
             cnnBDOpeMov.Open()
-            For intI = 0 To datCdx.Rows.Count - 1
+            For intI = 0 To davCdx.Count - 1
                 PBar1.PerformStep()
                 Try
+                    ' Rows are taken from the table by position up to the view's count, so the
+                    ' view must hold the same rows in the same order as tabCdx.
                     dr1 = dasCdx.Tables("tabCdx").Rows(intI)
                     Try
                         strClave = dr1.Item("aCve")
