@@ -1,7 +1,7 @@
 ' Stand-in for Mono's System.Windows.Forms.DataGrid, which differs from .NET Framework's on an empty
 ' list: Mono reports CurrentRowIndex 0 (not -1), and setting it or Select(0) then throws
-' IndexOutOfRangeException; and when a filtered list goes from empty to non-empty Mono keeps no rows
-' until the list is refreshed; and Mono refuses CurrentRowIndex on a grid without a window (a hidden
+' IndexOutOfRangeException; and when a filtered list goes from empty to non-empty Mono moves to a row
+' not built yet (see DataSource); and Mono refuses CurrentRowIndex on a grid without a window (a hidden
 ' one). The forms' guards (If grd.CurrentRowIndex <> -1 Then grd.Select(0)) rely on the .NET
 ' behaviour, as does setting CurrentRowIndex past the last row (.NET keeps the last row).
 ' DataGrid.vbproj compiles this file with DATAGRID_BASE into GarvaNor.DataGrid.dll (the base class);
@@ -34,13 +34,47 @@ Namespace Global.GarvaNor.Mono
             If row >= 0 AndAlso row < Filas() Then Reintentar(Sub() MyBase.UnSelect(row))
         End Sub
 
-        ' Focus also meets Mono's stale rows when a list went from empty back to rows (a RowFilter cleared,
-        ' as after the cost-of-sales chart of the blank first row); the exception would end the program.
+        ' Focus also meets Mono's stale rows, should a list come back from empty unseen by DataSource below;
+        ' the exception would end the program.
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
             Reintentar(Sub() MyBase.OnEnter(e))
         End Sub
 
-        ' Mono's rows are stale (see above): refresh the list once and try again.
+        ' A list back from empty (a RowFilter cleared): Mono's grid moves to the new row before it rebuilds its
+        ' rows, and the exception, swallowed by the DataView, leaves its CurrentCell refusing every later row
+        ' (row 0 stays). The list tells this grid first (its handler is added before the grid binds the list):
+        ' bind the list again there, which rebuilds the rows.
+        Private lisVista As System.ComponentModel.IBindingList
+        Private bolVacia As Boolean
+
+        Public Shadows Property DataSource As Object
+            Get
+                Return MyBase.DataSource
+            End Get
+            Set(ByVal value As Object)
+                Dim lis = TryCast(If(TryCast(value, System.ComponentModel.IListSource)?.GetList(), value), System.ComponentModel.IBindingList)
+                If lis IsNot lisVista Then
+                    If lisVista IsNot Nothing Then RemoveHandler lisVista.ListChanged, AddressOf Lista_Cambio
+                    lisVista = lis
+                    If lis IsNot Nothing Then AddHandler lis.ListChanged, AddressOf Lista_Cambio
+                    bolVacia = lis IsNot Nothing AndAlso lis.Count = 0
+                End If
+                MyBase.DataSource = value
+            End Set
+        End Property
+
+        Private Sub Lista_Cambio(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+            If lisVista.Count = 0 Then
+                bolVacia = True
+            ElseIf bolVacia Then
+                bolVacia = False
+                Dim objFuente As Object = MyBase.DataSource
+                MyBase.DataSource = Nothing
+                MyBase.DataSource = objFuente
+            End If
+        End Sub
+
+        ' Mono's rows are stale (see above, DataSource): refresh the list once and try again.
         Private Sub Reintentar(ByVal accion As Action)
             Try
                 accion()
