@@ -239,6 +239,36 @@ Public Class CostosTests
         Assert.Equal(intAntes + 1, Bitacora())
     End Sub
 
+    ' Issue 12: a list that went empty, recipe pictures, "contains" under a filter, PLUs without a recipe.
+    <Fact>
+    Public Sub Tras_vaciar_la_lista_muestra_la_receta_elegida_con_sus_imagenes()
+        Dim strDir As String = Environment.CurrentDirectory
+        IO.Directory.CreateDirectory("/x/SIERRA/Recetas")
+        For Each strImg In {"pastel.png", "masa.png"}
+            Using bmp As New Drawing.Bitmap(2, 2)
+                bmp.Save("/x/SIERRA/Recetas/" & strImg, Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Next
+        Environment.CurrentDirectory = "/x"                      ' the drive the program puts before \SIERRA\Recetas
+        Try
+            Using frm = Recetario()
+                frm.txtNombre.Text = "zz"
+                Boton(frm, 2)                                    ' Exhibe todo
+                frm.grdIns.CurrentRowIndex = 1                   ' Pastel
+                Assert.Equal("RECETA   -   Pastel", frm.grdCdx.CaptionText)
+                Assert.NotNull(frm.picRec.Image)
+                frm.grdCdx.CurrentRowIndex = Filas(frm.grdCdx).FindIndex(Function(l) CStr(l("aIns")) = "400001")
+                Invocar(frm, "grdCdx_Click", frm.grdCdx, EventArgs.Empty)
+                Assert.NotNull(frm.picBas.Image)                 ' Masa base
+                Dim imgAmpliada As Drawing.Image = Nothing
+                ConVentanas(Sub() Invocar(frm, "picRec_Click", frm.picRec, EventArgs.Empty), Sub(v) imgAmpliada = CType(Campo(v, "_picImagen"), PictureBox).Image)
+                Assert.NotNull(imgAmpliada)
+            End Using
+        Finally
+            Environment.CurrentDirectory = strDir
+        End Try
+    End Sub
+
     <Fact>
     Public Sub La_auditoria_cuenta_recetas_insumos_basicos_y_plus()
         Using frm As New frmAud_Auditar
