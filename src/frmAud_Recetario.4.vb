@@ -337,7 +337,7 @@ Partial Public Class frmAud_Recetario
     End Sub
 
     Private Sub Actualiza_Receta()
-        For Me.intI = 0 To davRec.Count - 1
+        For Me.intI = 0 To dasRec.Tables("grdIns").Rows.Count - 1
             Try
                 dr1 = dasRec.Tables("grdIns").Rows(intI)
                 ' Carga_Receta reloads davInsRec for this recipe before the search runs, so the

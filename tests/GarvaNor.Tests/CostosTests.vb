@@ -270,6 +270,17 @@ Public Class CostosTests
     End Sub
 
     <Fact>
+    Public Sub Contiene_un_insumo_con_un_grupo_filtrado()
+        Using frm = Recetario()
+            frm.txtGpo.Text = "002"
+            Invocar(frm, "txtGpo_KeyDown", frm.txtGpo, New KeyEventArgs(Keys.Enter))
+            frm.txtTip.Text = "1"
+            frm.txtIns.Text = "00002"                            ' Azucar: in Pastel (001) and Limonada (002)
+            Assert.Equal("554321", Claves(frm))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub La_auditoria_cuenta_recetas_insumos_basicos_y_plus()
         Using frm As New frmAud_Auditar
             frm.Show()
