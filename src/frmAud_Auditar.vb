@@ -497,11 +497,19 @@ Public Class frmAud_Auditar
     Private Sub Verifica_Plus()
         Carga_Plus()
 
+        ' PreparaStr quotes every value, so these are string comparisons. The loop below counts the
+        ' plus with a recipe among these same rows.
+        strFiltro = "(aSup <> " & PreparaStr(9) & ")" _
+                  & " AND (aLen = " & PreparaStr(5) & ")" _
+                  & " AND (aMo1 <> " & PreparaStr(0) & " AND aMo2 <> " & PreparaStr(0) & ")"
+        davPlu.RowFilter = strFiltro
+        modTotPlus = davPlu.Count
+
         intRec = 0
 
         For intI = 0 To davPlu.Count - 1
             Try
-                dr1 = dasPlu.Tables("grdPlu").Rows(intI)
+                dr1 = davPlu(intI).Row
                 strClaveRec = dr1.Item("aPlu")
                 ' Codes starting with 9, and codes whose trimmed length is not 5, are skipped. The
                 ' others get a leading 5 to form the OpeRec key, so 12345 is looked up as 512345.
@@ -521,15 +529,6 @@ Public Class frmAud_Auditar
             End Try
 
         Next
-
-
-        ' PreparaStr quotes every value, so these are string comparisons. The loop above does not
-        ' test aMo1 or aMo2.
-        strFiltro = "(aSup <> " & PreparaStr(9) & ")" _
-                  & " AND (aLen = " & PreparaStr(5) & ")" _
-                  & " AND (aMo1 <> " & PreparaStr(0) & " AND aMo2 <> " & PreparaStr(0) & ")"
-        davPlu.RowFilter = strFiltro
-        modTotPlus = davPlu.Count
 
         ' Plus without a recipe is the filtered total minus those found. With 120 plus and 95
         ' found this gives 25.

@@ -281,6 +281,15 @@ Public Class CostosTests
     End Sub
 
     <Fact>
+    Public Sub La_auditoria_cuenta_los_plus_sin_receta_entre_los_que_tienen_importe()
+        Sql(modstrBDOpe, "INSERT INTO OpePlu VALUES ('11111','Sopa',0,20)")  ' has a recipe, but no amount
+        Using frm As New frmAud_Auditar
+            frm.Show()
+            Assert.Equal({"1", "3"}, {frm.lblPlu.Text, frm.lblTotPlus.Text})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub La_auditoria_cuenta_recetas_insumos_basicos_y_plus()
         Using frm As New frmAud_Auditar
             frm.Show()
