@@ -35,9 +35,20 @@ Namespace Global.GarvaNor.Mono
         End Sub
 
         ' Focus also meets Mono's stale rows, should a list come back from empty unseen by DataSource below;
-        ' the exception would end the program.
+        ' and on an empty list Mono still edits a cell of row 0 on focus and ends that edit when focus leaves
+        ' (.NET edits none). Either exception would end the program.
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
-            Reintentar(Sub() MyBase.OnEnter(e))
+            Try
+                Reintentar(Sub() MyBase.OnEnter(e))
+            Catch ex As IndexOutOfRangeException When Filas() = 0
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            Try
+                MyBase.OnLeave(e)
+            Catch ex As IndexOutOfRangeException When Filas() = 0
+            End Try
         End Sub
 
         ' A list back from empty (a RowFilter cleared): Mono's grid moves to the new row before it rebuilds its

@@ -253,6 +253,8 @@ Public Class CostosTests
         Try
             Using frm = Recetario()
                 frm.txtNombre.Text = "zz"
+                frm.grdIns.Focus()                               ' a click on the empty list, then elsewhere
+                frm.txtNombre.Focus()
                 Boton(frm, 2)                                    ' Exhibe todo
                 frm.grdIns.CurrentRowIndex = 1                   ' Pastel
                 Assert.Equal("RECETA   -   Pastel", frm.grdCdx.CaptionText)
