@@ -183,6 +183,7 @@ Public Class frmAud_EdoResAnu2
                 If tbaPrincipal.Buttons(8).Enabled Then
                     Exhibe_Grid()
                     Crear_EdoRes()
+                    If chkDll.Checked Then Calcular_Dolares()
                 End If
                 Try
                     modRep = 20
@@ -291,6 +292,7 @@ Public Class frmAud_EdoResAnu2
                 Cursor.Current = Cursors.WaitCursor
                 Exhibe_Grid()
                 Crear_EdoRes()
+                If chkDll.Checked Then Calcular_Dolares()
         End Select
     End Sub
 

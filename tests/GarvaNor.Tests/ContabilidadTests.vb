@@ -210,6 +210,22 @@ Public Class ContabilidadTests
     End Sub
 
     <Fact>
+    Public Sub Estado_de_resultados_con_dolares_marcados_imprime_y_calcula_en_dolares()
+        Using frm As New frmAud_EdoResAnu2
+            frm.Show()
+            frm.chkDll.Checked = True
+            ' Calcular still pending: the print recalculates and converts.
+            Dim rpt = ConVentanas(Sub() Boton(frm, 2)).Single().Reporte
+            Assert.Equal(250D, CDec(Fila(rpt, "001")("Ene")))
+            Assert.Equal(130D, CDec(Fila(rpt, "007")("Tot")))
+            Assert.Equal("Dólares", rpt.Parametros("Moneda"))
+            Boton(frm, 8)
+            Assert.Equal({250D, -100D, -20D}, {CDec(Renglon(frm, "007")("Ene")), CDec(Renglon(frm, "007")("Feb")), CDec(Renglon(frm, "007")("Mar"))})
+            Assert.Equal(130D, CDec(Renglon(frm, "007")("Tot")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Estado_de_resultados_grafica_de_barras_del_grupo_del_renglon()
         Using frm As New frmAud_EdoResAnu2
             frm.Show()
