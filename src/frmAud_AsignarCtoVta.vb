@@ -31,6 +31,7 @@ Public Class frmAud_AsignarCtoVta
     Dim strScv As String
     Dim strCve As String
     Dim intI As Integer
+    Dim blnActOk As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -94,6 +95,7 @@ Public Class frmAud_AsignarCtoVta
         If grdGpo.CurrentRowIndex = -1 Then Exit Sub
 
         Call Actualizar_Gpo()
+        If Not blnActOk Then Exit Sub
 
         Beep()
         MessageBox.Show("Registro actualizado...", "Grupo...", MessageBoxButtons.OK)
@@ -114,6 +116,7 @@ Public Class frmAud_AsignarCtoVta
         If grdAlm.CurrentRowIndex = -1 Then Exit Sub
 
         Call Actualizar_Alm()
+        If Not blnActOk Then Exit Sub
 
         Beep()
         MessageBox.Show("Registro actualizado...", "Almacen...", MessageBoxButtons.OK)
@@ -205,6 +208,7 @@ Public Class frmAud_AsignarCtoVta
     ''' grid is still reloaded afterwards.
     ''' </summary>
     Private Sub Actualiza_datos()
+        blnActOk = False
         Try
             ' The connection string is set again before every Open because this connection object
             ' is closed and disposed after each use.
@@ -214,6 +218,7 @@ Public Class frmAud_AsignarCtoVta
             cmdDatos.Parameters.AddWithValue("@Scv", PreparaStr(strScv))
             cmdDatos.Parameters.AddWithValue("@Clave", PreparaStr(strCve))
             cmdDatos.ExecuteNonQuery()
+            blnActOk = True
 
         Catch ex As Exception
             '** MENSAJE DE ERROR AL EJECUTAR EL PROCEDIMIENTO **
