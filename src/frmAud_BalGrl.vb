@@ -252,6 +252,7 @@ Public Class frmAud_BalGrl
                     strActividad = "Reporte: Gráfica de Pastel. Balance General. "
                     Registra_seguridad()
                 Catch err As Exception
+                    MessageBox.Show(err.Message.ToString())
                 End Try
 
 
@@ -634,10 +635,14 @@ Public Class frmAud_BalGrl
             dapTot.SelectCommand.Parameters.AddWithValue("@Mes", ParametroStr(modMesOpe))
             dapTot.SelectCommand.Parameters.AddWithValue("@Sig", ParametroStr(CStr(intM)))
             dapTot.Fill(dasTot, "tblTot")
-            dr2 = dasTot.Tables("tblTot").Rows(0)
-            strCta = dr2("aCta")
-            strNom = dr2("aNom")
-            decTot = dr2("aTot")
+            strNom = ""
+            decTot = 0
+            If dasTot.Tables("tblTot").Rows.Count > 0 Then
+                dr2 = dasTot.Tables("tblTot").Rows(0)
+                strCta = dr2("aCta")
+                strNom = dr2("aNom")
+                decTot = dr2("aTot")
+            End If
         Catch err As Exception
             MessageBox.Show(err.Message.ToString())
         Finally
