@@ -35,10 +35,14 @@ Partial Public Class frmAud_ConsultaAnualIns2
             For intMes = 1 To intMaxMes
                 PBar1.PerformStep()
                 Try
-                    ' Rows are addressed by month number 1 to 12, so row 0 is never filled and the
-                    ' table needs at least 13 rows. A missing row throws, the message box shows,
-                    ' and the loop moves on to the next month.
-                    dr1 = dasCdx3.Tables("tabCdx3").Rows(intMes)
+                    ' Rows are addressed by month number 1 to 12 as row intMes - 1; a missing row
+                    ' is added as a copy of row 0, whose values are then overwritten.
+                    If dasCdx3.Tables("tabCdx3").Rows.Count < intMes Then
+                        dr1 = dasCdx3.Tables("tabCdx3").NewRow()
+                        dr1.ItemArray = dasCdx3.Tables("tabCdx3").Rows(0).ItemArray
+                        dasCdx3.Tables("tabCdx3").Rows.Add(dr1)
+                    End If
+                    dr1 = dasCdx3.Tables("tabCdx3").Rows(intMes - 1)
                     Select Case intMes
                         Case 1 : dr1("aMes") = "Ene"
                         Case 2 : dr1("aMes") = "Feb"
