@@ -27,9 +27,11 @@ Partial Public Class frmAud_ConsultaAnualIns2
         strFiltro = ""
         'Nombre
         If txtNombre.Text <> "" Then strFiltro = strFilNombre
-        ' The non-zero filter is always appended, so rows whose twelve month columns and a01 to
-        ' a12 are all zero never show, whatever chkZero says.
-        If strFiltro = "" Then strFiltro = strFilZro Else strFiltro += " AND " + strFilZro
+        ' The non-zero filter is appended only when chkZero is ticked, so rows whose twelve month
+        ' columns and a01 to a12 are all zero show unless chkZero is ticked.
+        If chkZero.Checked Then
+            If strFiltro = "" Then strFiltro = strFilZro Else strFiltro += " AND " + strFilZro
+        End If
         'Tipo
         If cmbTip.SelectedIndex <> 5 Then
             If strFiltro = "" Then
