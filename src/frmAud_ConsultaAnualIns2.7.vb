@@ -140,7 +140,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub mnuConAld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAld.Click
         frmConAlm.ShowDialog()
         If modClaveAlm = "" Then
-            txtAlo.Focus()
+            txtAld.Focus()
         Else
             txtAld.Text = modClaveAlm
             Procesa_grid()
@@ -225,7 +225,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdNum.Dispose()
             dapNum.Dispose()
-            darNum.Close()
+            If darNum IsNot Nothing Then darNum.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
