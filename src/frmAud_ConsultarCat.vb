@@ -123,7 +123,7 @@ Public Class frmAud_ConsultarCat
         Dim strFiltro, strQuery As String
 
         'Preparación del query
-        strQuery = "(aNol LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strQuery = "(aNol LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
 
         strFiltro = strQuery
 

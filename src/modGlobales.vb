@@ -128,6 +128,11 @@ Public Module modGlobales
         End Try
     End Sub
 
+    ''' <summary>Encierra entre corchetes [, ], * y % para que un filtro LIKE tome literal el texto tecleado.</summary>
+    Public Function EscapaLike(ByVal strValor As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(strValor, "[\[\]*%]", "[$0]")
+    End Function
+
     ''' <summary>Graba strTipo y strActividad en la bitácora de seguridad.</summary>
     Public Sub Registra_seguridad()
         Call New claseRegistraSeguridad().Registra_seguridad()
