@@ -68,6 +68,7 @@ Public Class frmAud_ConsultarPlus
                     strActividad = "Reporte: Catálogo de Plus"
                     Registra_seguridad()
                 Catch exc As Exception
+                    MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
         End Select
     End Sub
@@ -133,7 +134,7 @@ Public Class frmAud_ConsultarPlus
         ' The typed text plus "*" is never blank, so PreparaStr always quotes it and never yields
         ' NULL here. For example, O'Ha gives (aNol LIKE 'O''Ha*'): leading spaces are trimmed, but
         ' trailing spaces stay part of the prefix.
-        strFiltro = "(aNol LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aNol LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strqry = strFiltro
         '************ Ejecuta los procesos en el primer dataview ****************
         davPlu.RowFilter = strqry
