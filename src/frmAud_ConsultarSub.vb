@@ -118,7 +118,7 @@ Public Class frmAud_ConsultarSub
         ' surrounding spaces trimmed, so typing " O'Ne" gives (aNol LIKE 'O''Ne*'). The "*" is
         ' appended before PreparaStr, so the value is never blank and the NULL branch is not
         ' reached here.
-        Dim strFiltro As String = "(" & "aNol" & " LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        Dim strFiltro As String = "(" & "aNol" & " LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
 
         davPlu.RowFilter = strFiltro
         modStrFiltro = strFiltro
