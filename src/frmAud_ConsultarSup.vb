@@ -96,7 +96,7 @@ Public Class frmAud_ConsultarSup
         Dim strFiltro As String
         ' Prefix match on the name. For example, typing O'Ro gives (aNol LIKE 'O''Ro*'). The text
         ' never arrives empty here, so the "NULL" branch of PreparaStr is not reached.
-        strFiltro = "(aNol LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aNol LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strValor = strFiltro
         davPlu.RowFilter = strValor
         modStrFiltro = strValor
