@@ -113,6 +113,7 @@ Public Class frmAud_FecSub
                     strActividad = "Reporte: Ventas por subcategoria resúmen"
                     Registra_seguridad()
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             Case 6 'Imprimir-Barras
@@ -161,7 +162,7 @@ Public Class frmAud_FecSub
 
     Private Sub txtPlu_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPlu.TextChanged
         'Pluxx
-        strNumPlu = txtPlu.Text.Trim + StrDup(5 - Len(txtPlu.Text), " ")
+        strNumPlu = txtPlu.Text.Trim + StrDup(5 - Len(txtPlu.Text.Trim), " ")
         Asignar_nombreCompleto()
         Exhibe_grid()
         Procesa_grid()
