@@ -132,7 +132,7 @@ Public Class frmAud_FecSup
                     Registra_seguridad()
 
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message.ToString(), "Status", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 End Try
             Case 6
                 Try
@@ -143,6 +143,7 @@ Public Class frmAud_FecSup
                     strActividad = "Reporte: Gráfica de ventas por supercategoria resúmen - Barras"
                     Registra_seguridad()
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString(), "Status", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 End Try
             Case 8
                 Try
@@ -153,6 +154,7 @@ Public Class frmAud_FecSup
                     strActividad = "Reporte: Gráfica de ventas por supercategoria resúmen - Pastel"
                     Registra_seguridad()
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString(), "Status", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 End Try
         End Select
 
@@ -208,7 +210,7 @@ Public Class frmAud_FecSup
         If txtPlu.Text <> "" Then
             ' One character gives (aPlu LIKE 'A*'), which matches every code starting with that
             ' character.
-            strFilPlu = "(aPlu LIKE " & PreparaStr(txtPlu.Text & "*") & ")"
+            strFilPlu = "(aPlu LIKE " & PreparaStr(EscapaLike(txtPlu.Text) & "*") & ")"
             strFiltro = strFilPlu
             If datVenta.Rows.Count <> 0 Then
                 davVenta.RowFilter = strFiltro
