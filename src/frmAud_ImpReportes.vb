@@ -168,6 +168,14 @@ Public Class frmAud_ImpReportes
     Private Sub frmCnt_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
+    ' The callers show the same instance again for every print, so the report documents are
+    ' released only when the form itself is disposed.
+    Private Sub frmCnt_ImpReportes_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        For Each fld As System.Reflection.FieldInfo In Me.GetType().GetFields(System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.DeclaredOnly)
+            Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(fld.GetValue(Me), CrystalDecisions.CrystalReports.Engine.ReportDocument)
+            If rpt IsNot Nothing Then rpt.Dispose()
+        Next
+    End Sub
     ''' <summary>
     ''' This fills and shows the report selected by modRep. Each case follows the same steps: copy
     ''' the shared DataView into datTabla, bind it, set the report's parameters, and give the report
