@@ -271,7 +271,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darDatos.Close()
+            If darDatos IsNot Nothing Then darDatos.Close()
         End Try
     End Sub
 
@@ -418,7 +418,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
                 datFecha = datFecha.AddDays(1.0#)
             Next
         Catch exc As Exception
-            'Nothing
+            MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' CloseArchive runs even when opening or extracting failed.
             ZipForge1.CloseArchive()
@@ -429,7 +429,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
         lblAvance.Visible = False
 
         ' The summary is shown only for a range. Single-date messages come from Proceso_iniciar.
-        If dtpFecha1.Value <> dtpFecha2.Value Then
+        If dtpFecha1.Value.Date <> dtpFecha2.Value.Date Then
             MessageBox.Show("Fueron instalados " + intDiasAcum.ToString + " días, de " + intMaxFecha.ToString + " solicitados", "Fin de proceso", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -475,12 +475,12 @@ Partial Public Class frmAud_ManAcuDiaAnt
                 Restaurar_PosB()
                 ' Per-day messages appear only when a single date was requested, so a range does
                 ' not stop on every missing day.
-                If dtpFecha1.Value = dtpFecha2.Value Then
+                If dtpFecha1.Value.Date = dtpFecha2.Value.Date Then
                     MessageBox.Show("No existe la venta del " + datFecha.Date.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             End If
         Else
-            If dtpFecha1.Value = dtpFecha2.Value Then
+            If dtpFecha1.Value.Date = dtpFecha2.Value.Date Then
                 MessageBox.Show("No existe la venta del " + Mid(datFecha.Date.ToString, 1, 10), "Status", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         End If
