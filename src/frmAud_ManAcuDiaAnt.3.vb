@@ -18,8 +18,8 @@ Partial Public Class frmAud_ManAcuDiaAnt
     Dim strPathPos As String
 
     ''' <summary>
-    ''' Each step ignores its own failure, so later steps still run if a copy or delete did not
-    ''' happen.
+    ''' Each delete ignores its own failure, so later steps still run if it did not happen. A failed
+    ''' backup copy ends the sub before the live files are deleted.
     ''' </summary>
     Private Sub Respaldar_PosB()
         ChDir(strPathPos)
@@ -38,12 +38,14 @@ Partial Public Class frmAud_ManAcuDiaAnt
             strDes = Mid(CurDir(), 1, 2) & "\POS\BakPOS-B"
             FileCopy(strFue, strDes)
         Catch ex As Exception
+            Exit Sub
         End Try
         Try
             strFue = Mid(CurDir(), 1, 2) & "\POS\POS-B.xxx"
             strDes = Mid(CurDir(), 1, 2) & "\POS\BakPOS-B.xxx"
             FileCopy(strFue, strDes)
         Catch ex As Exception
+            Exit Sub
         End Try
         Try
             ' The live files are deleted only after the backup copies were attempted above.
@@ -54,17 +56,18 @@ Partial Public Class frmAud_ManAcuDiaAnt
             Kill("POS-B.XXX")
         Catch ex As Exception
         End Try
+        Dim strUniPos As String = Mid(CurDir(), 1, 2)
         ChDir(strPathTrf)
         Try
             ' After ChDir(strPathTrf) the drive comes from the transfer path, not the POS path.
             strFue = Mid(CurDir(), 1, 2) & "\TrfAnv\POS-B"
-            strDes = Mid(CurDir(), 1, 2) & "\POS\POS-B"
+            strDes = strUniPos & "\POS\POS-B"
             FileCopy(strFue, strDes)
         Catch ex As Exception
         End Try
         Try
             strFue = Mid(CurDir(), 1, 2) & "\TrfAnv\POS-B.XXX"
-            strDes = Mid(CurDir(), 1, 2) & "\POS\POS-B.XXX"
+            strDes = strUniPos & "\POS\POS-B.XXX"
             FileCopy(strFue, strDes)
         Catch ex As Exception
         End Try
@@ -75,6 +78,9 @@ Partial Public Class frmAud_ManAcuDiaAnt
     ''' </summary>
     Private Sub Restaurar_PosB()
         ChDir(strPathPos)
+        If Dir("BakPOS-B") = "" Or Dir("BakPOS-B.xxx") = "" Then
+            Exit Sub
+        End If
         Try
             Kill("POS-B")
         Catch ex As Exception
@@ -88,12 +94,14 @@ Partial Public Class frmAud_ManAcuDiaAnt
             strDes = Mid(CurDir(), 1, 2) & "\POS\POS-B"
             FileCopy(strFue, strDes)
         Catch ex As Exception
+            Exit Sub
         End Try
         Try
             strFue = Mid(CurDir(), 1, 2) & "\POS\BakPOS-B.xxx"
             strDes = Mid(CurDir(), 1, 2) & "\POS\POS-B.xxx"
             FileCopy(strFue, strDes)
         Catch ex As Exception
+            Exit Sub
         End Try
         Try
             Kill("BakPOS-B")
