@@ -528,7 +528,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
             Try
                 intDias = cmdAnv.ExecuteScalar
             Catch ex As Exception
-                datFecha2 = Today
+                intDias = 0
             Finally
                 cmdAnv.Dispose()
             End Try
