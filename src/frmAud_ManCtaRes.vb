@@ -130,6 +130,7 @@ Public Class frmAud_ManCtaRes
     Private Sub txtCc1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc1.TextChanged
         ' The lookup runs only once all four digits are present. A found main account enables the
         ' save button.
+        tbaPrincipal.Buttons(4).Enabled = False
         If Len(txtCc1.Text) = txtCc1.MaxLength Then
             strCtaContab = txtCc1.Text
             Leer_Mayor()
@@ -336,7 +337,7 @@ Public Class frmAud_ManCtaRes
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If Not darCnt Is Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -353,6 +354,7 @@ Public Class frmAud_ManCtaRes
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
             MessageBox.Show("Error al actualizar datos:" & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDCnt.Close()
@@ -378,6 +380,7 @@ Public Class frmAud_ManCtaRes
 
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             dapCnt.Dispose()
         End Try
