@@ -148,8 +148,8 @@ Partial Public Class frmAud_Recetario
                 ' dialog closes.
                 intIdxRec = grdIns.CurrentRowIndex
                 intIdxBas = grdCdx.CurrentRowIndex
-                ' Any exception here skips the audit entry and the selection restore, and shows no
-                ' message.
+                ' Any exception here skips the audit entry and the selection restore, and shows the
+                ' error message.
                 Try
                     Dispose_ImagenRec()
                     Leer_CdxRec()
@@ -174,6 +174,7 @@ Partial Public Class frmAud_Recetario
                         End If
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case 8 'Imprime Recetario**************
                 If chkExh.Checked Then
@@ -194,8 +195,9 @@ Partial Public Class frmAud_Recetario
                         modExh = 0
                     End If
                     ' Each pass selects one row, loads its ingredients and basics, and opens the
-                    ' print dialog once. The audit entry is written once after the loop, using
-                    ' strMsg from the last pass.
+                    ' print dialog once. The audit entry is written once after the loop, when no
+                    ' pass failed, using strMsg from the last pass.
+                    Dim bolFalla As Boolean = False
                     For intRec = 0 To davRec.Count - 1
                         grdIns.Select(grdIns.CurrentRowIndex)
                         Procesa_Receta()
@@ -256,6 +258,8 @@ Partial Public Class frmAud_Recetario
                                 End If
                             End If
                         Catch ex As Exception
+                            bolFalla = True
+                            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                         grdIns.UnSelect(grdIns.CurrentRowIndex)
                         ' The loop moves through rows by setting the grid's current row, not by
@@ -264,9 +268,11 @@ Partial Public Class frmAud_Recetario
                         grdIns.CurrentRowIndex = intRec + 1
                     Next
                     If davRec.Count > 0 Then grdIns.Select(grdIns.CurrentRowIndex)
-                    strTipo = "R"
-                    strActividad = "Reporte: Recetario Recetas " & strMsg
-                    Registra_seguridad()
+                    If Not bolFalla Then
+                        strTipo = "R"
+                        strActividad = "Reporte: Recetario Recetas " & strMsg
+                        Registra_seguridad()
+                    End If
                 End If
         End Select
     End Sub
