@@ -63,7 +63,7 @@ Partial Public Class frmAud_Recetario
                     dr1("aPoc") = CDec((decCtoUni / decPreVta) * 100)
                     ' Sale price with tax. For example, price 100 with IVA 16 gives 116.
                     dr1("aVei") = CDec(decPreVta * (1 + (modDecIva / 100)))
-                    strNomImg = CStr(dr1("aImg"))
+                    strNomImg = dr1("aImg").ToString
                     ' A target percentage of zero gives a suggested price of 0 instead of dividing
                     ' by zero.
                     If decPorCto1 = 0 Then
