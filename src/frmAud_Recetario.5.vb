@@ -224,7 +224,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -355,12 +355,14 @@ Partial Public Class frmAud_Recetario
                 If Mid(CStr(dr1("aIns")), 1, 1) = "4" Then
                     strClaveBas = CStr(dr1("aIns"))
                     Lee_Basico()
-                    Calcula_CostoUnitarioBasico()
-                    dr1("aPan") = decCtoBas / decFr
+                    If BolExisteBas Then
+                        Calcula_CostoUnitarioBasico()
+                        dr1("aPan") = decCtoBas / decFr
+                    End If
                 End If
                 ' The picture is attached whether or not the row is a basic, unless the cost step
                 ' above threw.
-                strNomImg = CStr(dr1("aImg"))
+                strNomImg = dr1("aImg").ToString
                 Cargar_Imagen()
             Catch ex As Exception
             End Try
@@ -377,9 +379,11 @@ Partial Public Class frmAud_Recetario
             ' basic-preparation row. The picture loads only when the cost step succeeded.
             strClaveBas = CStr(dr1("aIns"))
             Lee_Basico()
-            Calcula_CostoUnitarioBasico()
-            dr1("aPan") = decCtoBas / decFr
-            strNomImg = CStr(dr1("aImg"))
+            If BolExisteBas Then
+                Calcula_CostoUnitarioBasico()
+                dr1("aPan") = decCtoBas / decFr
+            End If
+            strNomImg = dr1("aImg").ToString
             Cargar_Imagen()
         Catch ex As Exception
         End Try
@@ -392,9 +396,9 @@ Partial Public Class frmAud_Recetario
             ' When the named picture is missing, a default picture is loaded so that aJpg always
             ' gets bytes whenever either file can be opened.
             If File.Exists("C:\SierraDocs\BitMaps\Recetas\" & strNomImg) Then
-                fs = New FileStream("C:\SierraDocs\BitMaps\Recetas\" & strNomImg, FileMode.Open)
+                fs = New FileStream("C:\SierraDocs\BitMaps\Recetas\" & strNomImg, FileMode.Open, FileAccess.Read)
             Else
-                fs = New FileStream("C:\SierraDocs\Imag\sierra1x.png", FileMode.Open)
+                fs = New FileStream("C:\SierraDocs\Imag\sierra1x.png", FileMode.Open, FileAccess.Read)
             End If
             br = New BinaryReader(fs)
             Dim bytImagen(CInt(fs.Length)) As Byte
@@ -404,8 +408,8 @@ Partial Public Class frmAud_Recetario
             dr1("aJpg") = bytImagen
         Catch ex As Exception
         Finally
-            br.Close()
-            fs.Close()
+            If br IsNot Nothing Then br.Close()
+            If fs IsNot Nothing Then fs.Close()
         End Try
     End Sub
 
