@@ -96,7 +96,7 @@ Partial Public Class frmAud_Recetario
         End If
 
         'busca selección
-        If txtSel.Text <> "" Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else
