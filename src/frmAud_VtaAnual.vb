@@ -79,6 +79,7 @@ Partial Public Class frmAud_VtaAnual
                     strActividad = "Reporte: Anual - " & modTitRep
                     Registra_seguridad()
                 Catch ex2 As Exception
+                    MessageBox.Show(ex2.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
         End Select
     End Sub
@@ -114,21 +115,20 @@ Partial Public Class frmAud_VtaAnual
         ' Nothing compares as zero for an Integer, so this only skips an empty table.
         If datVenta.Rows.Count <> Nothing Then
             Try
-                ' A sum over no rows, or over only null values, is DBNull and cannot convert to
-                ' Decimal; the exception is swallowed, so that month and every later month stay at
-                ' zero.
-                decTot(1) = datVenta.Compute("SUM(a01)", strFiltro)
-                decTot(2) = datVenta.Compute("SUM(a02)", strFiltro)
-                decTot(3) = datVenta.Compute("SUM(a03)", strFiltro)
-                decTot(4) = datVenta.Compute("SUM(a04)", strFiltro)
-                decTot(5) = datVenta.Compute("SUM(a05)", strFiltro)
-                decTot(6) = datVenta.Compute("SUM(a06)", strFiltro)
-                decTot(7) = datVenta.Compute("SUM(a07)", strFiltro)
-                decTot(8) = datVenta.Compute("SUM(a08)", strFiltro)
-                decTot(9) = datVenta.Compute("SUM(a09)", strFiltro)
-                decTot(10) = datVenta.Compute("SUM(a10)", strFiltro)
-                decTot(11) = datVenta.Compute("SUM(a11)", strFiltro)
-                decTot(12) = datVenta.Compute("SUM(a12)", strFiltro)
+                ' A sum over no rows, or over only null values, is DBNull; Suma_Mes returns zero
+                ' for that month.
+                decTot(1) = Suma_Mes("a01")
+                decTot(2) = Suma_Mes("a02")
+                decTot(3) = Suma_Mes("a03")
+                decTot(4) = Suma_Mes("a04")
+                decTot(5) = Suma_Mes("a05")
+                decTot(6) = Suma_Mes("a06")
+                decTot(7) = Suma_Mes("a07")
+                decTot(8) = Suma_Mes("a08")
+                decTot(9) = Suma_Mes("a09")
+                decTot(10) = Suma_Mes("a10")
+                decTot(11) = Suma_Mes("a11")
+                decTot(12) = Suma_Mes("a12")
 
                 ' For example, 1,000.00 in January and 2,500.50 in March, with the other months at
                 ' zero, give 3,500.50.
@@ -266,6 +266,14 @@ Partial Public Class frmAud_VtaAnual
         Next
 
     End Sub
+
+    Private Function Suma_Mes(ByVal strCol As String) As Decimal
+        Dim objSuma As Object = datVenta.Compute("SUM(" & strCol & ")", strFiltro)
+        If objSuma Is DBNull.Value Then
+            Return 0
+        End If
+        Return Convert.ToDecimal(objSuma)
+    End Function
 
     Private Function PreparaStr(ByVal strValor As String) As String
 
