@@ -147,7 +147,7 @@ Public Class frmAud_VtaAnualConc
                 modTipRep = 2
                 davVenta3 = New DataView
                 datVenta = davVenta2.Table.Clone
-                For intI = 0 To davVenta.Count - 1
+                For intI = 0 To davVenta2.Count - 1
                     datVenta.ImportRow(davVenta2(intI).Row)
                 Next
                 davVenta3 = datVenta.DefaultView
