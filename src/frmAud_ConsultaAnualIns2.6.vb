@@ -9,7 +9,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
         ' This is DataView RowFilter syntax, where "*" is the LIKE wildcard, so the name matches
         ' as a prefix.
-        strFilNombre = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr(cmbTip.SelectedIndex.ToString()) & ")" 'Producto,Servicio, etc..
         ' aSel is a string of flags. The number typed in txtSel picks the position, and that
         ' character must be "1". Val gives 0 for text that is not a number.
@@ -237,7 +237,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         decExi = decIni + decEnt - decSal 'inicial + entradas - salidas
     End Sub
     Private Sub Filtro_EntradaInicial()
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' Types C, E and N count as entries.
         strFilTip = "(aTip = " & PreparaStr("C") & " OR aTip = " & PreparaStr("E") & " OR aTip = " & PreparaStr("N") & ")" 'Compra,Entrada,Devolución Clientes
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
@@ -245,14 +245,14 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Prepara_Filtro()
     End Sub
     Private Sub Filtro_Entrada()
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("C") & " OR aTip = " & PreparaStr("E") & " OR aTip = " & PreparaStr("N") & ")" 'Compra,Entrada,Devolución Clientes
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
         strFilIns = "(aIns = " & PreparaStr(strClave) & ")"
         Prepara_Filtro()
     End Sub
     Private Sub Filtro_SalidaInicial()
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' Types F, S, D, T, V, M, K and P count as exits.
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("S") & " OR aTip = " & PreparaStr("D") & " OR aTip = " & PreparaStr("T") & _
         " OR aTip = " & PreparaStr("V") & " OR aTip = " & PreparaStr("M") & " OR aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("P") & ")"
@@ -262,7 +262,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Prepara_Filtro()
     End Sub
     Private Sub Filtro_Salida()
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("S") & " OR aTip = " & PreparaStr("D") & " OR aTip = " & PreparaStr("T") & _
         " OR aTip = " & PreparaStr("V") & " OR aTip = " & PreparaStr("M") & " OR aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("P") & ")"
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
@@ -271,7 +271,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Prepara_Filtro()
     End Sub
     Private Sub Filtro_Venta()
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' Sales are the subset F, K and V of the exit types.
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("V") & ")" 'Venta
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"

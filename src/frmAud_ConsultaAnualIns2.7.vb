@@ -329,7 +329,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
         ' The trailing "*" keeps the text from ever being blank, so this is never NULL. For
         ' example, "O'Br" becomes "(aDes LIKE 'O''Br*')".
-        strFilNombre = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' The type code in aTip is compared with the combo position as text, so type codes must
         ' equal their positions in vwTipos. An index of -1 gives "(aTip = '-1')" and hides every
         ' row.

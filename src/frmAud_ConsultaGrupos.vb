@@ -98,7 +98,7 @@ Public Class frmAud_ConsultaGrupos
     Private Sub Ejecuta_Proceso()
         Dim strFiltro As String
         ' Prefix match on the name.
-        strFiltro = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         davGpo.RowFilter = strFiltro
         modStrFiltro = strFiltro
     End Sub

@@ -96,7 +96,7 @@ Public Class frmAud_ConsultaSelecciones
     Private Sub Ejecuta_Proceso()
         Dim strFiltro As String
         ' Prefix match on the name.
-        strFiltro = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         davSel.RowFilter = strFiltro
         modStrFiltro = strFiltro
     End Sub

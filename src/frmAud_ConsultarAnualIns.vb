@@ -1015,7 +1015,7 @@ Public Class frmAud_ConsultarAnualIns
             datFecha2 = DateSerial(modAno, Mid(strFec2, 5, 2), Mid(strFec2, 7, 2))
         End If
         ' LIKE with a trailing * is a prefix match on the movement name.
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' Entry movements are types C, E and N; the exit filters use F, S, D, T, V, M, K and P. An
         ' item's stock is only right if every movement type falls in one of the two lists.
         strFilTip = "(aTip = " & PreparaStr("C") & " OR aTip = " & PreparaStr("E") & " OR aTip = " & PreparaStr("N") & ")"
@@ -1029,7 +1029,7 @@ Public Class frmAud_ConsultarAnualIns
 
     Private Sub Filtro_Entrada()
 
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("C") & " OR aTip = " & PreparaStr("E") & " OR aTip = " & PreparaStr("N") & ")"
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
         strFilIns = "(aIns = " & PreparaStr(strClave) & ")"
@@ -1047,7 +1047,7 @@ Public Class frmAud_ConsultarAnualIns
             strFec2 = Format(dtpFechaIni.Value.Date.AddDays(-1), "yyyyMMdd").ToString
             datFecha2 = DateSerial(modAno, Mid(strFec2, 5, 2), Mid(strFec2, 7, 2))
         End If
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("S") & " OR " & _
                     "aTip = " & PreparaStr("D") & " OR aTip = " & PreparaStr("T") & " OR " & _
                     "aTip = " & PreparaStr("V") & " OR aTip = " & PreparaStr("M") & " OR " & _
@@ -1060,7 +1060,7 @@ Public Class frmAud_ConsultarAnualIns
 
     Private Sub Filtro_Salida()
 
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("S") & " OR " & _
                     "aTip = " & PreparaStr("D") & " OR aTip = " & PreparaStr("T") & " OR " & _
                     "aTip = " & PreparaStr("V") & " OR aTip = " & PreparaStr("M") & " OR " & _
@@ -1073,7 +1073,7 @@ Public Class frmAud_ConsultarAnualIns
 
     Private Sub Filtro_Venta()
 
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("V") & ")"
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
         strFilIns = "(aIns = " & PreparaStr(strClave) & ")"
@@ -1402,7 +1402,7 @@ Public Class frmAud_ConsultarAnualIns
 
         strTip = "C"
 
-        strFilNombre = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' aTip is compared with the combo's index as text. The rows of vwTipos must therefore be
         ' ordered so that row n describes aTip = n.
         strFilTip = "(aTip = " & PreparaStr(cmbTip.SelectedIndex.ToString()) & ")"

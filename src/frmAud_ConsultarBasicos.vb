@@ -60,7 +60,7 @@ Public Class frmAud_ConsultarBasicos
     End Sub
 
     Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
-        davBas.RowFilter = If(txtNombre.Text = "", "", "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")")
+        davBas.RowFilter = If(txtNombre.Text = "", "", "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")")
         If grdBas.CurrentRowIndex <> -1 Then grdBas.Select(0)
     End Sub
 

@@ -82,7 +82,7 @@ Public Class frmAud_ConsultarClientes
     Private Sub Ejecuta_Proceso()
         Dim strFiltro As String
         ' Prefix match on the name.
-        strFiltro = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         davCli.RowFilter = strFiltro
         modStrFiltro = strFiltro
     End Sub

@@ -60,7 +60,7 @@ Public Class frmAud_ConsultarInsumos
     End Sub
 
     Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
-        davIns.RowFilter = If(txtNombre.Text = "", "", "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")")
+        davIns.RowFilter = If(txtNombre.Text = "", "", "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")")
         If grdIns.CurrentRowIndex <> -1 Then grdIns.Select(0)
     End Sub
 

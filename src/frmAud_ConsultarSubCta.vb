@@ -68,7 +68,7 @@ Public Class frmAud_ConsultarSubCta
 
     Private Sub Procesa_grid()
         Dim strFiltro As String
-        strFiltro = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFiltro = "(aNom LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         If modBalRes = 1 Then strFiltro = strFiltro & " AND (aCta < '4')"
         davCta.RowFilter = strFiltro
         If (Me.grdCta.CurrentRowIndex <> -1) Then 'Proteje grid cuando esta vacío

@@ -222,7 +222,7 @@ Public Class frmAud_FecCat
 
             ' Prefix match in DataView syntax, e.g. "1" gives (aPlu LIKE '1*'). The same
             ' expression feeds Compute, so the totals match the rows shown.
-            strFilPlu = "(aPlu LIKE " & PreparaStr(txtPlu.Text & "*") & ")"
+            strFilPlu = "(aPlu LIKE " & PreparaStr(EscapaLike(txtPlu.Text) & "*") & ")"
 
             strFiltro = strFilPlu
 

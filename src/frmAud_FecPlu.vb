@@ -498,7 +498,7 @@ Public Class frmAud_FecPlu
         strFilTipo = "(aTip = " + PreparaStr(strTip) + ")"
         ' The code box works as a prefix match: "12" becomes aPlu LIKE '12*' and keeps every code
         ' starting with 12.
-        strFilPlu = "(aPlu LIKE " + PreparaStr(txtPlu.Text + "*") + ")"
+        strFilPlu = "(aPlu LIKE " + PreparaStr(EscapaLike(txtPlu.Text) + "*") + ")"
         If cmbTipo.SelectedIndex <> 3 Then
             If strFiltro = "" Then
                 strFiltro = strFilTipo

@@ -196,7 +196,7 @@ Public Class frmAud_FecSub
 
         'Actualiza el filtro
         If txtPlu.Text <> "" Then
-            strFilPlu = "(aPlu LIKE " & PreparaStr(txtPlu.Text & "*") & ")"
+            strFilPlu = "(aPlu LIKE " & PreparaStr(EscapaLike(txtPlu.Text) & "*") & ")"
             strFiltro = strFilPlu
             If datVenta.Rows.Count <> 0 Then
                 davVenta.RowFilter = strFiltro

@@ -570,7 +570,7 @@ Partial Public Class frmAud_Recetario
 
     Private Sub Ejecuta_Proceso()
         ' The trailing * makes this a prefix match on the recipe name.
-        strFilNombre = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         strFilIns = "(aFil = " & PreparaStr("1") & ")"
         strFilGpo = "(aGpo = " & PreparaStr(txtGpo.Text) & ")"
         ' Selections are flag strings. Selection number n keeps the rows whose aSel has '1' at

@@ -70,7 +70,7 @@ Partial Public Class frmAud_Recetario
     End Sub
     Private Sub Ejecuta_Filtro()
         'ejecuta el filtro
-        strFilNombre = "(aDre LIKE " & PreparaStr(txtNombre.Text & "*") _
+        strFilNombre = "(aDre LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") _
             & ")"
 
         strFilGpo = "(aGpo = " & PreparaStr(txtGpo.Text) & ")"
