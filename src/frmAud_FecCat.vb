@@ -173,7 +173,7 @@ Public Class frmAud_FecCat
 
         ' Pads the code to five characters so it compares with the first five characters of each
         ' CSV line, e.g. "12" becomes "12   ". MaxLength 2 keeps the pad count between 3 and 5.
-        strNumPlu = txtPlu.Text.Trim & StrDup(5 - Len(txtPlu.Text), " ")
+        strNumPlu = txtPlu.Text.Trim & StrDup(5 - Len(txtPlu.Text.Trim), " ")
 
         Asignar_nombreCompleto()
 

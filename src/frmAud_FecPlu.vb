@@ -299,7 +299,7 @@ Public Class frmAud_FecPlu
     Private Sub txtPlu_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPlu.TextChanged
         ' Pads the code to five characters because catalog lines hold the code in their first five
         ' columns. MaxLength 5 on txtPlu keeps the pad count from going negative.
-        strNumPlu = txtPlu.Text.Trim() + StrDup(5 - Len(txtPlu.Text), " ")
+        strNumPlu = txtPlu.Text.Trim() + StrDup(5 - Len(txtPlu.Text.Trim()), " ")
         Asignar_nombreCompleto()
         If bLoad = False Then
             Exhibe_grid()

@@ -179,7 +179,7 @@ Public Class frmAud_FecSup
     Private Sub txtPlu_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPlu.TextChanged
         ' Padded to five characters to match Mid(line, 1, 5) in Asignar_nombreCompleto. MaxLength
         ' is 1, so "A" becomes "A" plus four spaces.
-        strNumPlu = txtPlu.Text.Trim() + StrDup(5 - Len(txtPlu.Text), " ")
+        strNumPlu = txtPlu.Text.Trim() + StrDup(5 - Len(txtPlu.Text.Trim()), " ")
         Call Asignar_nombreCompleto()
         Call Exhibe_grid()
         Call Procesa_grid()
