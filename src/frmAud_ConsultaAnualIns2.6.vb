@@ -40,7 +40,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
             End If
         End If
         'Selecciones
-        If Len(txtSel.Text) > 0 Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else : strFiltro += " AND " & strFilSel
@@ -291,7 +291,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         If strFilTip <> "" Then
             If strFiltro = "" Then strFiltro = strFilTip Else strFiltro += " AND " + strFilTip
         End If
-        If Len(txtSel.Text) > 0 Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then strFiltro = strFilSel Else strFiltro += " AND " & strFilSel
         End If
     End Sub

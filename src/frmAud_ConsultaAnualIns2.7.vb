@@ -363,7 +363,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 strFiltro = strFiltro & " AND " & strFilTip
             End If
         End If
-        If Len(txtSel.Text) > 0 Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else

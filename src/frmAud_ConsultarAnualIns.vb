@@ -1107,7 +1107,7 @@ Public Class frmAud_ConsultarAnualIns
                 strFiltro = strFiltro & " AND " & strFilTip
             End If
         End If
-        If Len(txtSel.Text) > 0 Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else
@@ -1430,7 +1430,7 @@ Public Class frmAud_ConsultarAnualIns
                 strFiltro = strFiltro & " AND " & strFilTip
             End If
         End If
-        If Len(txtSel.Text) > 0 Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else

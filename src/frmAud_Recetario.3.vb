@@ -593,7 +593,7 @@ Partial Public Class frmAud_Recetario
                 strFiltro = strFiltro & " AND " & strFilGpo
             End If
         End If
-        If txtSel.Text <> "" Then
+        If Val(txtSel.Text) >= 1 Then
             If strFiltro = "" Then
                 strFiltro = strFilSel
             Else
