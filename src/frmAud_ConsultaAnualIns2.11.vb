@@ -380,10 +380,14 @@ Partial Public Class frmAud_ConsultaAnualIns2
 
                 Try
 
-                    ' Month n is written to row n, so row 0 keeps its query values and OpeGpo must
-                    ' return at least 13 rows. A shorter table throws here, and this Try shows one
-                    ' message for each missing month.
-                    dr1 = dasCdx3.Tables("tabCdx3").Rows(intMes)
+                    ' Month n is written to row n - 1; a missing row is added as a copy of row 0,
+                    ' whose values are then overwritten.
+                    If dasCdx3.Tables("tabCdx3").Rows.Count < intMes Then
+                        dr1 = dasCdx3.Tables("tabCdx3").NewRow()
+                        dr1.ItemArray = dasCdx3.Tables("tabCdx3").Rows(0).ItemArray
+                        dasCdx3.Tables("tabCdx3").Rows.Add(dr1)
+                    End If
+                    dr1 = dasCdx3.Tables("tabCdx3").Rows(intMes - 1)
 
                     'Mes
                     Select Case intMes
