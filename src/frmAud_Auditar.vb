@@ -409,7 +409,7 @@ Public Class frmAud_Auditar
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -581,7 +581,7 @@ Public Class frmAud_Auditar
         Finally
             cmdRec.Dispose()
             dapRec.Dispose()
-            darRec.Close()
+            If darRec IsNot Nothing Then darRec.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

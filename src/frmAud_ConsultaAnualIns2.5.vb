@@ -635,7 +635,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdNum.Dispose()
             dapNum.Dispose()
-            darNum.Close()
+            If darNum IsNot Nothing Then darNum.Close()
         End Try
     End Sub
 
@@ -692,7 +692,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdNum.Dispose()
             dapNum.Dispose()
-            darNum.Close()
+            If darNum IsNot Nothing Then darNum.Close()
         End Try
     End Sub
 
@@ -745,7 +745,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdNum.Dispose()
             dapNum.Dispose()
-            darNum.Close()
+            If darNum IsNot Nothing Then darNum.Close()
         End Try
     End Sub
 

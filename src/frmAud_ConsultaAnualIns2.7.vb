@@ -258,7 +258,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
                 cmdAlm.Dispose()
                 dapAlm.Dispose()
-                darAlm.Close()
+                If darAlm IsNot Nothing Then darAlm.Close()
                 cnnBDOpe.Close()
                 cnnBDOpe.Dispose()
         End Try
@@ -291,7 +291,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -556,7 +556,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -588,7 +588,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         Finally
             cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If darSel IsNot Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try

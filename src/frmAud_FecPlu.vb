@@ -475,7 +475,7 @@ Public Class frmAud_FecPlu
         Finally
             cmdRec.Dispose()
             dapRec.Dispose()
-            darRec.Close()
+            If darRec IsNot Nothing Then darRec.Close()
         End Try
     End Sub
 
@@ -877,7 +877,7 @@ Public Class frmAud_FecPlu
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
         End Try
     End Sub
 
@@ -948,7 +948,7 @@ Public Class frmAud_FecPlu
         Finally
             cmdPrm.Dispose()
             dapPrm.Dispose()
-            darPrm.Close()
+            If darPrm IsNot Nothing Then darPrm.Close()
             cnnBDOpePrm.Close()
             cnnBDOpePrm.Dispose()
         End Try

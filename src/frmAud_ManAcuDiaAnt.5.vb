@@ -127,7 +127,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
              MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darDatos.Close()
+            If darDatos IsNot Nothing Then darDatos.Close()
         End Try
     End Sub
     ''' <summary>
@@ -173,7 +173,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
              MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darDatos.Close()
+            If darDatos IsNot Nothing Then darDatos.Close()
         End Try
     End Sub
 

@@ -197,7 +197,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -330,7 +330,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -516,7 +516,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

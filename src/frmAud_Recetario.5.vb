@@ -280,7 +280,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -454,7 +454,7 @@ Partial Public Class frmAud_Recetario
         Finally
             cmdBas.Dispose()
             dapBas.Dispose()
-            darBas.Close()
+            If darBas IsNot Nothing Then darBas.Close()
             cnnBDOpeBas.Close()
             cnnBDOpeBas.Dispose()
         End Try
