@@ -103,6 +103,8 @@ Public Class CostosTests
             frm.txtNombre.Text = "zz"
             Assert.Equal("", Claves(frm))
             Assert.Equal(-1, frm.grdIns.CurrentRowIndex)
+            frm.txtNombre.Text = "pasta 50% sal"                 ' a typed % is taken literally
+            Assert.Equal("", Claves(frm))
             frm.txtNombre.Text = ""
             frm.txtGpo.Text = "001"
             Invocar(frm, "txtGpo_KeyDown", frm.txtGpo, New KeyEventArgs(Keys.Enter))
@@ -117,6 +119,9 @@ Public Class CostosTests
             frm.cmbTip.SelectedIndex = 5
             frm.cmbSigno.SelectedIndex = 1                       ' > 30 %
             frm.cmbPorCto.SelectedIndex = 30
+            Assert.Equal("512345", Claves(frm))
+            frm.txtSel.Text = "0"                                ' no flag 0: the selection is left out
+            Invocar(frm, "txtSel_KeyDown", frm.txtSel, New KeyEventArgs(Keys.Enter))
             Assert.Equal("512345", Claves(frm))
         End Using
     End Sub
