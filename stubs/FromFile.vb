@@ -1,4 +1,4 @@
-' Stand-in for System.Drawing.Image.FromFile where the forms call it unqualified (frmAud_Recetario.6.vb,
+' Stand-in for System.Drawing.Image.FromFile where the forms call it unqualified (frmAud_Recetario.Filtros.vb,
 ' through Imports System.Drawing.Image): Mono's FromFile hands the path to its native image loader, which
 ' ignores MONO_IOMAP, so the settings' Windows paths (backslashes) never load and the recipe pictures stay
 ' blank. A module member of the program's namespace is found before the imported type's: this one reads
