@@ -71,7 +71,7 @@ Public Class frmAud_Auditar
     Dim intRec As Integer
     Dim bolExisteRec As Boolean
 
-    Private Sub frmPru_Auditar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_Auditar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
             strPF = Environment.GetEnvironmentVariable("programfiles(x86)")

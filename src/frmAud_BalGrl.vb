@@ -147,7 +147,7 @@ Public Class frmAud_BalGrl
     Dim strClave As String = "0001"
     Dim bolExisteRegistro As Boolean
 
-    Private Sub frmCnt_BalGrl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_BalGrl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
 
         'Logo
@@ -261,7 +261,7 @@ Public Class frmAud_BalGrl
 
     End Sub
 
-    Private Sub frmCnt_BalGrl_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmAud_BalGrl_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         modAno = strAnoAnt
         modstrBDCnt = strBDCntAnt
         modstrcnnBDCnt = strCnnBDCntAnt

@@ -9,7 +9,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     ''' 44 transfers, 45 warehouse movements. Any other value leaves the grid unloaded and the
     ''' frames hidden.
     ''' </summary>
-    Private Sub frmCom_ConsultarCompras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultaAnualIns2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveIns = ""

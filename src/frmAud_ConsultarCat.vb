@@ -24,7 +24,7 @@ Public Class frmAud_ConsultarCat
     Private claRegSeg As New claseRegistraSeguridad
     Private intMensaje As Integer
 
-    Private Sub frmAnv_ConsultarCat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarCat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Exhibe el logo del sistema
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

@@ -179,7 +179,7 @@ Partial Public Class frmAud_ConsultarCostoVenta
 
 #Region "PROCEDIMIENTOS"
 
-    Private Sub frmCom_ConsultarCompras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarCostoVenta_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -25,7 +25,7 @@ Public Class frmAud_ConsultarPlus
     Private intMensaje As Integer
 #End Region
 
-    Private Sub frmAnv_ConsultarPlus_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarPlus_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Exhibir logotipo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

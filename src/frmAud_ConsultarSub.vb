@@ -13,7 +13,7 @@ Public Class frmAud_ConsultarSub
     Dim claRegSeg As New claseRegistraSeguridad
     Dim intMensaje As Integer
 
-    Private Sub frmIxretro_ConsultarSub_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarSub_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'exhibición del logotipo
         claExhibeLogo.clase_ExhibeLogo()

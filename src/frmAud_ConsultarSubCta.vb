@@ -21,7 +21,7 @@ Public Class frmAud_ConsultarSubCta
     Private strCta As String
     Private davCta As New DataView
 
-    Private Sub frmCnt_ConsultarSubCta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarSubCta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         Call Exhibe_grid()
@@ -29,7 +29,7 @@ Public Class frmAud_ConsultarSubCta
     End Sub
 
     ' La misma forma se vuelve a abrir con ShowDialog: la clave se limpia cada vez que se muestra.
-    Private Sub frmCnt_ConsultarSubCta_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+    Private Sub frmAud_ConsultarSubCta_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then
             modClaveCnt = ""
             modNomCta = ""

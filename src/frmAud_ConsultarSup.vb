@@ -25,7 +25,7 @@ Public Class frmAud_ConsultarSup
     Private claRegSeg As New claseRegistraSeguridad
     Private intMensaje As Integer
 
-    Private Sub frmAnv_ConsultarSup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ConsultarSup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         ' Cleared on load so a caller sees an empty key when the dialog closes without a

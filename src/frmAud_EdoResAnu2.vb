@@ -149,7 +149,7 @@ Public Class frmAud_EdoResAnu2
     ''' Parameters must load before the grid. Leer_Parametros sets modMesOpe, and Leer_Parametros2
     ''' loads the rates and aOrd codes.
     ''' </summary>
-    Private Sub frmCnt_EdoRes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_EdoResAnu2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modCtaContab = ""

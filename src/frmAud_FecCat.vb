@@ -44,7 +44,7 @@ Public Class frmAud_FecCat
 
     End Sub
 
-    Private Sub frmAnv_FecCat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_FecCat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             PicLogo.Image = Image.FromFile(modPathImag & "\" & "sierra1x.png")
         Catch ex As Exception

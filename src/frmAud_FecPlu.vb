@@ -101,7 +101,7 @@ Public Class frmAud_FecPlu
 
     End Sub
 
-    Private Sub frmAnv_FecPlu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_FecPlu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             PicLogo.Image = Image.FromFile(modPathImag + "\sierra1x.png")
         Catch ex As System.Exception

@@ -58,7 +58,7 @@ Public Class frmAud_FecSub
 
     End Sub
 
-    Private Sub frmAnv_FecSub_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_FecSub_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Logotipo 
         Try

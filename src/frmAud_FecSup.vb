@@ -81,7 +81,7 @@ Public Class frmAud_FecSup
 
 #End Region
 
-    Private Sub frmAnv_FecSup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_FecSup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             ' A missing logo file is ignored and the form still opens.

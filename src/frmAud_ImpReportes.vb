@@ -147,7 +147,7 @@ Public Class frmAud_ImpReportes
     ''' <summary>
     ''' strPF must be set before ExhibeReporte, because cases 28 and 29 build file paths from it.
     ''' </summary>
-    Private Sub frmCnt_ImpReportes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ImpReportes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Under WOW64, a 32-bit process reads "x86" here, while a 64-bit process reads "AMD64".
         ' Both branches therefore resolve to the 32-bit Program Files folder on 64-bit Windows,
         ' where the recipe layouts for cases 28 and 29 are looked up. Any other architecture
@@ -165,12 +165,12 @@ Public Class frmAud_ImpReportes
         ExhibeReporte()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub frmCnt_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmAud_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
     ' The callers show the same instance again for every print, so the report documents are
     ' released only when the form itself is disposed.
-    Private Sub frmCnt_ImpReportes_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub frmAud_ImpReportes_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         For Each fld As System.Reflection.FieldInfo In Me.GetType().GetFields(System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.DeclaredOnly)
             Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(fld.GetValue(Me), CrystalDecisions.CrystalReports.Engine.ReportDocument)
             If rpt IsNot Nothing Then rpt.Dispose()

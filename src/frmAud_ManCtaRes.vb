@@ -64,7 +64,7 @@ Public Class frmAud_ManCtaRes
 
 #Region " Inicio del formulario."
 
-    Private Sub frmCnt_MantCtaRes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_ManCtaRes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
 
         PicLogo.Image = claExhibeLogo.clase_imgLogo

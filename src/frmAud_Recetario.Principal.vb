@@ -20,7 +20,7 @@ Partial Public Class frmAud_Recetario
 
 #End Region
 
-    Private Sub frmPru_ConsultarRecetas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_Recetario_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         Me.PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveBas = ""

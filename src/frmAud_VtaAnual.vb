@@ -36,7 +36,7 @@ Partial Public Class frmAud_VtaAnual
 
     End Sub
 
-    Private Sub frmAud_Anual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_VtaAnual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'levanta imagen
         Try

@@ -44,7 +44,7 @@ Public Class frmAud_VtaAnualConc
     End Sub
 
 #Region "Form"
-    Private Sub frmAnv_AnualConc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_VtaAnualConc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' If the logo file is missing or cannot be read, the form opens without it.
             Me.PicLogo.Image = Image.FromFile(modPathImag & "\sierra1x.png")

@@ -50,7 +50,7 @@ Public Class frmAud_VtaTotDia
     Dim strLoc, strFecha1, strFecha2 As String
 
 
-    Private Sub frmAnv_Detalle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAud_VtaTotDia_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' A missing or unreadable logo file is ignored and the form loads without it.
             PicLogo.Image = System.Drawing.Bitmap.FromFile(modPathImag & "\sierra1x.png")
