@@ -16,7 +16,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub txtAlo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlo.KeyPress
         ' Enter, Tab and Esc are swallowed so that they never reach the text. Only digits and
         ' control keys such as Backspace get through.
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
             If Char.IsNumber(e.KeyChar) Or _
@@ -53,7 +53,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     End Sub
 
     Private Sub txtAld_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAld.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
             If Char.IsNumber(e.KeyChar) Or _
@@ -111,7 +111,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     End Sub
 
     Private Sub txtNum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNum.KeyPress
-        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
+        If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
             If Char.IsNumber(e.KeyChar) Or _

@@ -422,7 +422,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
     Private Sub txtGpo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtGpo.KeyPress
         ' Enter, Tab and Esc are swallowed. Digits and other control keys pass, and everything
         ' else is blocked, so only numbers get in.
-        If e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(9) Or e.KeyChar = ChrW(27) Then 'Enter 
+        If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then 'Enter 
             e.Handled = True : Exit Sub
         ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
         Else : e.Handled = True
@@ -454,7 +454,7 @@ Partial Public Class frmAud_ConsultaAnualIns2
         End If
     End Sub
     Private Sub txtSel_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSel.KeyPress
-        If e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(9) Or e.KeyChar = ChrW(27) Then 'Enter 
+        If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then 'Enter 
             e.Handled = True : Exit Sub
         ElseIf Char.IsNumber(e.KeyChar) Or Char.IsControl(e.KeyChar) Then
         Else : e.Handled = True

@@ -146,7 +146,7 @@ Public Class frmAud_ManCtaRes
     End Sub
 
     Private Sub txtCc1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyCode = 13 Or e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtCc1.Text) = 4 Then
                 txtCc1.Focus()
             Else
@@ -183,7 +183,7 @@ Public Class frmAud_ManCtaRes
     End Sub
 
     Private Sub txtCc2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2.KeyDown
-        If e.KeyCode = 13 Or e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Select Case Len(txtCc2.Text)
                 Case 0
                     txtCc2.Focus()
