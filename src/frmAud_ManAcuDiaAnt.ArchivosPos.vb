@@ -48,7 +48,7 @@ Partial Public Class frmAud_ManAcuDiaAnt
             Exit Sub
         End Try
         Try
-            ' The live files are deleted only after the backup copies were attempted above.
+            ' The live files are deleted only after both backup copies above succeeded.
             Kill("POS-B")
         Catch ex As Exception
         End Try
