@@ -341,6 +341,8 @@ Partial Public Class frmAud_ConsultaAnualIns2
                 Registra_seguridad()
                 Cursor.Current = System.Windows.Forms.Cursors.Default
             Case 8 'Gráfica
+                ' With no row shown there is no supply to chart.
+                If grdCdx.CurrentRowIndex = -1 Then Exit Select
                 modFecImp = Today.ToShortDateString
                 modTit = modClaveIns & "  " & modClaveNom.Trim & "    " & modClaveUco
 

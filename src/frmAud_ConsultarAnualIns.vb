@@ -497,6 +497,8 @@ Public Class frmAud_ConsultarAnualIns
                 Cursor.Current = Cursors.Default
 
             Case 8 ' Imprimir gráfica
+                ' With no row shown there is no supply to chart.
+                If grdCdx.CurrentRowIndex = -1 Then Exit Select
                 modFecImp = Today.ToShortDateString
                 ' The chart title uses the key, description and unit set by the last
                 ' Asigna_campos.
@@ -1412,11 +1414,11 @@ Public Class frmAud_ConsultarAnualIns
         strFilSel = "(SUBSTRING(aSel," & Val(txtSel.Text) & ",1) = " & PreparaStr(1) & ")"
         strFilGpo = "(aGpo = " & PreparaStr(txtGpo.Text) & ")"
         ' The amount threshold applies to the suggestion (aSug) for report 28 and to the annual
-        ' total (aTot) for every other report.
+        ' total (aTot) for every other report. A blank or non-numeric amount counts as 0.
         If modRep = 28 Then ' Compra sugerida
-            strFilImp = "(aSug " & cmbSigno.Text & "" & PreparaStr(txtImp.Text) & ")"
+            strFilImp = "(aSug " & cmbSigno.Text & "" & PreparaStr(Str(Val(txtImp.Text))) & ")"
         Else
-            strFilImp = "(aTot " & cmbSigno.Text & "" & PreparaStr(txtImp.Text) & ")"
+            strFilImp = "(aTot " & cmbSigno.Text & "" & PreparaStr(Str(Val(txtImp.Text))) & ")"
         End If
 
         strFiltro = ""

@@ -109,6 +109,8 @@ Public Class frmAud_VtaAnualConc
                 Catch exc As Exception
                 End Try
             Case 6 'grafica
+                ' With no row shown there is no indicator to chart.
+                If grdVenta.CurrentRowIndex = -1 Then Exit Select
                 modRep = 5
                 intS = Me.grdVenta.CurrentRowIndex
                 modTipRep = 1
@@ -142,6 +144,7 @@ Public Class frmAud_VtaAnualConc
                 Catch exc As Exception
                 End Try
             Case 8 'grafica2
+                If grdVenta.CurrentRowIndex = -1 Then Exit Select
                 modRep = 6
                 intS = Me.grdVenta.CurrentRowIndex
                 modTipRep = 2

@@ -54,6 +54,8 @@ Public Class VtaAnualConcTests
             Dim rpt = ConVentanas(Sub() Boton(frm, 4)).Single().Reporte
             Assert.Equal(0, CType(rpt.Origen, DataTable).Rows.Count)
             Assert.Equal("Localización 5", rpt.Parametros("Titulo"))
+            Assert.Empty(ConVentanas(Sub() Boton(frm, 6)))          ' no row: no chart
+            Assert.Empty(ConVentanas(Sub() Boton(frm, 8)))
         End Using
         ' No indicators at all: an empty print, no error message.
         Sql(modstrBDANV, "DELETE FROM AnvTit")
