@@ -149,9 +149,9 @@ Public Class frmAud_FecPlu
                 Inicializar_campos()
                 Exhibe_grid()
                 Procesa_grid()
-                ' A fresh load has zeros in every cost column, so Calcular is enabled again until
-                ' costs are computed for this data.
-                tbaPrincipal.Buttons.Item(10).Enabled = True
+                ' A fresh load has zeros in every cost column, so Calcular is enabled again (with C
+                ' ticked, as the type, code and date handlers do) until costs are computed.
+                tbaPrincipal.Buttons.Item(10).Enabled = chkCto.Checked
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Case 4
                 Try

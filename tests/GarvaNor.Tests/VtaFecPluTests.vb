@@ -124,6 +124,8 @@ Public Class VtaFecPluTests
                 Assert.Equal("962.80", frm.lblVtaBruta.Text)
                 frm.cmbTipo.SelectedIndex = 1
                 Assert.Equal("80.00", frm.lblVtaNeta.Text)
+                Boton(frm, 2)
+                Assert.False(frm.tbaPrincipal.Buttons(10).Enabled)     ' no costing without the connection
             End Using
         Finally
             modPswSql = strPsw
