@@ -361,12 +361,14 @@ Partial Public Class frmAud_ManAcuDiaAnt
 
                                                         ' Column 31 equal to "9" was routed to the payment
                                                         ' branch, so intSup is 0 to 8 here, matching the
-                                                        ' supercategory codes 1 to 8. With 0, Mid raises an
-                                                        ' ArgumentException. The Catch below then abandons
-                                                        ' the line after the unit, PLU, waiter and hour
-                                                        ' writes above have already been made.
+                                                        ' supercategory codes 1 to 8. A 0 has no flag in
+                                                        ' modVecPrm and goes to type 3, as in Tipo_plu.
                                                         intSup = Val(Mid(strLinea, 31, 1))
-                                                        strTip = Mid(modVecPrm, intSup, 1)
+                                                        If intSup >= 1 Then
+                                                            strTip = Mid(modVecPrm, intSup, 1)
+                                                        Else
+                                                            strTip = ""
+                                                        End If
                                                         Define_intTip()
                                                         decVtaTip(intTip) += CDec(Val(Mid(strLinea, 70, 8)))
                                                         decIvaTip(intTip) = 0

@@ -257,6 +257,15 @@ Public Class ManAcuDiaAntTests
             frmVta.Show()
             Assert.Equal("7", frmVta.lblPlus.Text)
         End Using
+        ' A PLU whose super-category digit is 0 goes to menu type O, and its hour is written.
+        File.WriteAllBytes(strRaiz & "/BDrive/ZBack1/BK05052026.zip", Respaldo_diario({"ORDER1",
+            Cuenta("14", "00010.00", "00001.60", "01", "0007", "JUAN", "1", "1"),
+            Articulo("14", "1", "01101", "PAN", "00010.00", "0007", "1")}))
+        Using frm = Abrir(#5/5/2026#, #5/5/2026#)
+            Assert.Empty(ConVentanas(Sub() Boton(frm, 2)))
+        End Using
+        Assert.Equal(10D, CDec(Valor("SELECT AnvTipTot_Venta FROM AnvTipTot WHERE AnvTipTot_Fecha = '2026-05-05' AND AnvTipTot_Tipo = 'O'")))
+        Assert.Equal(10D, CDec(Valor("SELECT AnvVtaHor_Importe FROM AnvVtaHor WHERE AnvVtaHor_Fecha = '2026-05-05' AND AnvVtaHor_Hora = '14'")))
     End Sub
 
     <Fact>
