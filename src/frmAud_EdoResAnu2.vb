@@ -482,8 +482,8 @@ Public Class frmAud_EdoResAnu2
             modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") & modMesOpe.Trim
 
             Calcular_decResDlls()
-            decRub(1) = decRub(1) / decTc(intMes)
-            decRub(2) = decRub(2) / decTc(intMes)
+            decRub(1) = Dolares(decRub(1), decTc(intMes))
+            decRub(2) = Dolares(decRub(2), decTc(intMes))
             decRes = decRub(1) - decRub(2)
 
             decIng += decRub(1)
@@ -590,6 +590,12 @@ Public Class frmAud_EdoResAnu2
         Cursor.Current = Cursors.Default
     End Sub
 
+    ''' <summary>An amount in dollars at a month's rate. A month with no rate (0) gives 0.</summary>
+    Private Function Dolares(ByVal decImporte As Decimal, ByVal decTipo As Decimal) As Decimal
+        If decTipo = 0 Then Return 0
+        Return decImporte / decTipo
+    End Function
+
     ''' <summary>
     ''' Converts the loaded rows in place, each month at its own rate. Tot is then rebuilt as the
     ''' sum of the converted months. Running it twice divides again; unchecking chkDll reloads from
@@ -604,18 +610,18 @@ Public Class frmAud_EdoResAnu2
                     ' Only kinds 0, 1 and 2 carry amounts; separator rows are skipped.
                     Select Case Val(strReg)
                         Case 0, 1, 2
-                            dr1.Item("Ene") = dr1.Item("Ene") / decTc(1)
-                            dr1.Item("Feb") = dr1.Item("Feb") / decTc(2)
-                            dr1.Item("Mar") = dr1.Item("Mar") / decTc(3)
-                            dr1.Item("Abr") = dr1.Item("Abr") / decTc(4)
-                            dr1.Item("May") = dr1.Item("May") / decTc(5)
-                            dr1.Item("Jun") = dr1.Item("Jun") / decTc(6)
-                            dr1.Item("Jul") = dr1.Item("Jul") / decTc(7)
-                            dr1.Item("Ago") = dr1.Item("Ago") / decTc(8)
-                            dr1.Item("Sep") = dr1.Item("Sep") / decTc(9)
-                            dr1.Item("Oct") = dr1.Item("Oct") / decTc(10)
-                            dr1.Item("Nov") = dr1.Item("Nov") / decTc(11)
-                            dr1.Item("Dic") = dr1.Item("Dic") / decTc(12)
+                            dr1.Item("Ene") = Dolares(dr1.Item("Ene"), decTc(1))
+                            dr1.Item("Feb") = Dolares(dr1.Item("Feb"), decTc(2))
+                            dr1.Item("Mar") = Dolares(dr1.Item("Mar"), decTc(3))
+                            dr1.Item("Abr") = Dolares(dr1.Item("Abr"), decTc(4))
+                            dr1.Item("May") = Dolares(dr1.Item("May"), decTc(5))
+                            dr1.Item("Jun") = Dolares(dr1.Item("Jun"), decTc(6))
+                            dr1.Item("Jul") = Dolares(dr1.Item("Jul"), decTc(7))
+                            dr1.Item("Ago") = Dolares(dr1.Item("Ago"), decTc(8))
+                            dr1.Item("Sep") = Dolares(dr1.Item("Sep"), decTc(9))
+                            dr1.Item("Oct") = Dolares(dr1.Item("Oct"), decTc(10))
+                            dr1.Item("Nov") = Dolares(dr1.Item("Nov"), decTc(11))
+                            dr1.Item("Dic") = Dolares(dr1.Item("Dic"), decTc(12))
 
                             dr1.Item("Tot") = dr1.Item("Ene") + dr1.Item("Feb") + _
                                               dr1.Item("Mar") + dr1.Item("Abr") + _

@@ -273,6 +273,19 @@ Public Class ContabilidadTests
     End Sub
 
     <Fact>
+    Public Sub Estado_de_resultados_un_mes_sin_tipo_de_cambio_vale_cero_en_dolares()
+        Sql(modstrBDCnt, "UPDATE CntPrm SET CntPrm_Tc02 = 0")
+        Using frm As New frmAud_EdoResAnu2
+            frm.Show()
+            Boton(frm, 8)
+            frm.chkDll.Checked = True
+            Assert.Equal({250D, 0D, -20D, 230D}, {"Ene", "Feb", "Mar", "Tot"}.Select(Function(c) CDec(Renglon(frm, "007")(c))).ToArray())
+            Dim rpt = ConVentanas(Sub() Boton(frm, 6)).Single().Reporte
+            Assert.Equal({250D, 20D, 230D}, CType(rpt.Origen, DataTable).Rows.Cast(Of DataRow).Take(3).Select(Function(r) CDec(r("aTot"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Estado_de_resultados_un_subtotal_no_suma_la_casilla_cero()
         ' A formula line without a slot number writes slot 0; the subtotal "01-02-03" must not add it.
         Sql(modstrBDCnt, "INSERT INTO CntEdr VALUES ('000',4,'1',NULL,'Ventas (informativo)',NULL,'4101')")
